@@ -1,0 +1,4 @@
+Partial Public Class formMain
+    Inherits System.Windows.Forms.Form
+
+End Class
