@@ -2,7 +2,7 @@ Imports System.Math
 Imports System.Array
 Imports System.Net.WebClient
 
-Module func
+Module ModFunc
     ''' <summary>
     ''' Sums (element - avg) ^ n over a 2-D array, where avg is Arr_Sum divided by Arr_Num.
     ''' </summary>
