@@ -54,10 +54,10 @@ Partial Public Class formMain
     End Sub
 
     Private Sub BtnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReg.Click
-        If File.Exists("dll\sys.dat") Then
-            File.Delete("dll\sys.dat")
+        If File.Exists("dll/sys.dat") Then
+            File.Delete("dll/sys.dat")
         End If
-        Dim data_file As New FileInfo("dll\sys.dat")
+        Dim data_file As New FileInfo("dll/sys.dat")
         Dim reg_text_write As StreamWriter
         reg_text_write = data_file.CreateText()
         reg_text_write.Write(TxtReg2.Text)
@@ -77,7 +77,7 @@ Partial Public Class formMain
         Dim regcode, mustregcode As String
         Dim regdate, regday As Date
         filename = Environment.SystemDirectory 'Windows\System32目录
-        filename = filename & "\mathreg.dat"
+        filename = filename & "/mathreg.dat"
         If File.Exists(filename) Then
             Dim filestream As FileStream = File.OpenRead(filename)
             Dim streamreader As New System.IO.StreamReader(filestream, _
@@ -105,8 +105,8 @@ Partial Public Class formMain
         Else
             ' Without the record in the system directory, a code saved by BtnReg_Click is checked
             ' against this machine's id and, if it matches, copied to the system directory.
-            If File.Exists("dll\sys.dat") Then
-                Dim filestream2 As FileStream = File.OpenRead("dll\sys.dat")
+            If File.Exists("dll/sys.dat") Then
+                Dim filestream2 As FileStream = File.OpenRead("dll/sys.dat")
                 Dim streamreader2 As New System.IO.StreamReader(filestream2, _
                      System.Text.Encoding.Default)
                 regstatus = streamreader2.ReadLine
@@ -128,7 +128,7 @@ Partial Public Class formMain
                             TxtReg1.Text = mustregcode
                             regstatus = md5(Date.Today) & md5(Date.Today)
                             '删除注册文件
-                            File.Delete("dll\sys.dat")
+                            File.Delete("dll/sys.dat")
 
                         End If
                     Case Else '认为试用期
@@ -169,7 +169,7 @@ Partial Public Class formMain
     Private Sub writeTxtReg(ByVal value As String)
         Dim filename As String
         filename = Environment.SystemDirectory 'Windows\System32目录
-        filename = filename & "\mathreg.dat"
+        filename = filename & "/mathreg.dat"
         If File.Exists(filename) Then
             File.Delete(filename)
         End If
@@ -403,13 +403,13 @@ Partial Public Class formMain
 
     Private Sub formMain_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
         ' An existing result file is treated as unsaved results from this session.
-        If File.Exists("dll\result.dat") Then
+        If File.Exists("dll/result.dat") Then
             Dim ire As MsgBoxResult
             ire = MsgBox("结果还没保存！你要保存本次计算结果吗？", MsgBoxStyle.YesNo)
             If ire = MsgBoxResult.Yes Then
                 Call SaveResult()
             Else
-                File.Delete("dll\result.dat")
+                File.Delete("dll/result.dat")
             End If
         End If
     End Sub

@@ -67,8 +67,8 @@ Partial Public Class formMain
 
     '检查上次计算是否正常关闭的
     Private Sub CheckResult()
-        If File.Exists("dll\result.dat") Then
-            Rtxtresult.LoadFile("dll\result.dat", RichTextBoxStreamType.UnicodePlainText)
+        If File.Exists("dll/result.dat") Then
+            Rtxtresult.LoadFile("dll/result.dat", RichTextBoxStreamType.UnicodePlainText)
             ' Style 4 shows Yes and No. Answering No keeps the file, so the offer comes back next
             ' time.
             If MsgBox("由于断电或其它意外原因，导致上次计算意外中止，本系统临时为你保存了上次的计算结果！" & vbCrLf & _
@@ -250,7 +250,7 @@ Partial Public Class formMain
         If result = "" Then Exit Sub
         ' result.dat exists only while results are unsaved. It is deleted after saving, so a
         ' second call only reports that they were already saved.
-        If File.Exists("dll\result.dat") Then
+        If File.Exists("dll/result.dat") Then
             OpenConn()
             Dim sql As String
             Dim cmd As OleDbCommand
@@ -291,7 +291,7 @@ Partial Public Class formMain
             End If
             cmd = Nothing
             CloseConn()
-            File.Delete("dll\result.dat")
+            File.Delete("dll/result.dat")
             showStatus("计算结果保存成功!")
         Else
             showStatus("结果已经保存过了!")
@@ -340,7 +340,7 @@ Partial Public Class formMain
     '临时保存计算结果
     Private Sub SaveResultTemp()
         ' The encoding must match the one CheckResult uses to read this file back.
-        Rtxtresult.SaveFile("dll\result.dat", RichTextBoxStreamType.UnicodePlainText)
+        Rtxtresult.SaveFile("dll/result.dat", RichTextBoxStreamType.UnicodePlainText)
     End Sub
 
     '时间组件
@@ -358,7 +358,8 @@ Partial Public Class formMain
         Rtxtresult.Visible = True
         Pnlinbut.Visible = True
         Dim str As String
-        str = txtInbut.Text
+        ' Mono's TextBox ends a line typed with Enter in vbLf alone, Windows' in vbCrLf.
+        str = txtInbut.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         If str = "" Then
             showStatus("状态信息>>>等待输入信息....")
         Else
