@@ -330,6 +330,7 @@ Partial Public Class formMain
             ' span to read is twice the length less the count of characters whose Asc is negative.
             nLen = nLen * 2 - lst '因加密时反转所以解密相同方向
             txt = Mid(txt, 3, nLen)
+            nLen = Len(txt)
             st = 0
             If hideNum Mod 2 = 0 Then
                 '如果隐藏数字字符hideNum为偶数，则字符后面接字符串长度nLen

@@ -68,7 +68,8 @@ Partial Public Class formMain
     '检查上次计算是否正常关闭的
     Private Sub CheckResult()
         If File.Exists("dll/result.dat") Then
-            Rtxtresult.LoadFile("dll/result.dat", RichTextBoxStreamType.UnicodePlainText)
+            ' Mono's LoadFile reads UnicodePlainText as single bytes.
+            Rtxtresult.Text = File.ReadAllText("dll/result.dat", System.Text.Encoding.Unicode)
             ' Style 4 shows Yes and No. Answering No keeps the file, so the offer comes back next
             ' time.
             If MsgBox("由于断电或其它意外原因，导致上次计算意外中止，本系统临时为你保存了上次的计算结果！" & vbCrLf & _
