@@ -521,7 +521,7 @@ Public Class ClsMatrix
                         If ro2 > R Then ro2 = R
                         For y = 1 To Sp(1).length - 1
                             x1 = Sp(1).substring(y, 1)
-                            If x1 Like "[+-/~^]" Then
+                            If x1 Like "[*+-/~^]" Then
                                 Exit For
                             End If
                         Next
@@ -556,7 +556,7 @@ Public Class ClsMatrix
                     If ro1 > R Then ro1 = R
                     For y = 1 To kind.Length - 1
                         x1 = kind.Substring(y, 1)
-                        If x1 Like "[+-/~^]" Then
+                        If x1 Like "[*+-/~^]" Then
                             Exit For
                         End If
                     Next
@@ -578,7 +578,7 @@ Public Class ClsMatrix
                         If ro2 > C Then ro2 = C
                         For y = 1 To Sp(1).length - 1
                             x1 = Sp(1).substring(y, 1)
-                            If x1 Like "[+-/~^]" Then
+                            If x1 Like "[*+-/~^]" Then
                                 Exit For
                             End If
                         Next
@@ -607,7 +607,7 @@ Public Class ClsMatrix
                     If ro1 > C Then ro1 = C
                     For y = 1 To kind.Length - 1
                         x1 = kind.Substring(y, 1)
-                        If x1 Like "[+-/~^]" Then
+                        If x1 Like "[*+-/~^]" Then
                             Exit For
                         End If
                     Next

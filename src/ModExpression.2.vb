@@ -126,6 +126,8 @@ Partial Module ModExpression
                     ' key.
                     If value.Length - i - 1 >= 6 Then
                         Tail = value.Substring(i + 1, 6)
+                        ' A negative exponent is "-" and its key, e.g. 2^-1.
+                        If Tail.StartsWith("-") AndAlso value.Length - i - 1 >= 7 Then Tail = value.Substring(i + 1, 7)
                     Else
                         Tail = ""
                     End If
@@ -149,6 +151,8 @@ Partial Module ModExpression
                         ' is kept.
                         If TmpVar.ContainsKey(Tail) = True Then
                             Mid = TmpVar.Item(Tail)
+                        ElseIf TmpVar.ContainsKey(Tail.Substring(1)) AndAlso IsNumeric(TmpVar.Item(Tail.Substring(1))) Then
+                            Mid = -TmpVar.Item(Tail.Substring(1))
                         Else
                             Tail = ""
                         End If

@@ -152,21 +152,11 @@ Partial Module ModExpression
                     result = New Object(RowNum, ColNum) {}
                     For i = 0 To RowNum
                         For j = 0 To ColNum
-                            result(i, j) = Math.Tan(Val(getvalue(i, j))) + 2 * Math.Tan(1)
-                            If result(i, j) <> 0 Then
-                                result(i, j) = 1 / result(i, j)
-                            Else
-                                result(i, j) = 0
-                            End If
+                            result(i, j) = Math.PI / 2 - Math.Atan(Val(getvalue(i, j)))
                         Next j
                     Next i
                 Else
-                    result = Math.Tan(Val(getvalue)) + 2 * Math.Tan(1)
-                    If result <> 0 Then
-                        result = 1 / result
-                    Else
-                        result = 0
-                    End If
+                    result = Math.PI / 2 - Math.Atan(Val(getvalue))
                 End If
             Case "sec@("
                 getvalue = dofunc(getvalue)
@@ -819,7 +809,7 @@ Partial Module ModExpression
                 End If
             Case "rem@("
                 getvalue = dofunc(getvalue)
-                result = Arr_Re(getvalue)
+                result = If(IsArray(getvalue), Arr_Re(getvalue), 1 / getvalue)
             Case "rev@("
                 getvalue = dofunc(getvalue)
                 If IsArray(getvalue) Then
@@ -888,7 +878,7 @@ Partial Module ModExpression
                     result = New Object(CInt((arg1 + 1) * (arg2 + 1) - 1)) {}
                     For i = 0 To arg1
                         For j = 0 To arg2
-                            result(count) = getvalue(i, j)
+                            result(count) = CDbl(getvalue(i, j))
                             count = count + 1
                         Next j
                     Next i
@@ -930,11 +920,10 @@ Partial Module ModExpression
                             Next r
                             arg1 = CStr(temp).Trim
                             arg1 = arg1.split(" ")
-                            ' When every value occurs once, each of the first n − 1 positions
-                            ' ties at count 1, so n − 1 values are listed and the result is
-                            ' the no-mode message. Examples: [1, 2, 2, 3] gives "2"; [1, 1, 2,
-                            ' 2] gives "1 2".
-                            If UBound(arg1, 1) = UBound(result, 1) - 1 Then
+                            ' When every value occurs once the highest count is 1 and the
+                            ' result is the no-mode message. Examples: [1, 2, 2, 3] gives "2";
+                            ' [1, 1, 2, 2] gives "1 2"; [5, 5] gives "5".
+                            If count = 1 Then
                                 result = "无众数"
                             Else
                                 result = temp
@@ -1019,7 +1008,7 @@ Partial Module ModExpression
                         Next j
                     Next i
                     result = result.Trim()
-                    result = Split(result, " ")
+                    result = Array.ConvertAll(Split(result, " "), Function(text) Val(text))
                     Array.Sort(result)
                     ' total is n + 1, giving the rank (n + 1)·i/k. A whole rank picks that
                     ' 1-based element; otherwise the two neighbours are averaged. For [1, 2,
@@ -1057,11 +1046,10 @@ Partial Module ModExpression
                 ' is shown and an error string is returned.
                 If UBound(temp, 1) = UBound(arg2, 1) Then
                     For j = 0 To UBound(temp, 1)
-                        ' Arguments are substituted as raw text, in parameter order, before
-                        ' anything is evaluated. A parameter name that occurs inside another
-                        ' name, or inside an already substituted argument, is replaced as
-                        ' well.
-                        arg1 = arg1.Replace(temp(j), arg2(j))
+                        ' Each argument is evaluated and substituted as a temporary, in
+                        ' parameter order. A parameter name that occurs inside another name is
+                        ' replaced as well.
+                        arg1 = arg1.Replace(temp(j), SetValue(dofunc(arg2(j))))
                     Next j
                 Else
                     MsgBox("错误！输入的参数与自定义函数的参数个数不符!!")

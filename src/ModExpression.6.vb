@@ -681,9 +681,9 @@ Partial Friend Module ModExpression
                     ' number, returnvalue stays Nothing.
                     retu = 0
                     For tindme As Double = tempend To tempfirst Step tempincrease
-                        ' tindme becomes text through the implicit Double-to-String conversion,
-                        ' not through SetValue as in the other forms.
-                        tempvalue = cstr1.Replace(cname, tindme)
+                        ' tindme goes in through SetValue, so a negative value keeps its sign
+                        ' under ^.
+                        tempvalue = cstr1.Replace(cname, SetValue(tindme))
                         value2 = Getresult(tempvalue)
                         If IsNumeric(value2) Then
                             ReDim Preserve returnvalue(0, retu)

@@ -4,6 +4,8 @@ Partial Module ModExpression
 
     Const OpNum = 6
     Private TmpVar As Hashtable = New Hashtable
+    ' GetResult calls under way: a nested one (int@(, user formulas) leaves TmpVar to the outer one.
+    Private Depth As Integer
 
     Private Op As New ClsMatrix
 
@@ -14,15 +16,20 @@ Partial Module ModExpression
 
 
         Dim tmp
-        If value Like "*{*" Then
-            tmp = docondition(value)
-        Else
-            tmp = dofunc(value)
-        End If
+        Depth += 1
+        Try
+            If value Like "*{*" Then
+                tmp = docondition(value)
+            Else
+                tmp = dofunc(value)
+            End If
+        Finally
+            Depth -= 1
+        End Try
 
         ' The result was already taken out of the table by dofunc, so clearing here does not touch
         ' tmp.
-        TmpVar.Clear() '把所有临时变量的hashtable清空，要不可能内存不够
+        If Depth = 0 Then TmpVar.Clear() '把所有临时变量的hashtable清空，要不可能内存不够
 
         Dim Rtn
         Dim i, j, m, n As Integer
@@ -98,7 +105,7 @@ Partial Module ModExpression
         value = GetMatix(value)
         If value Like "*[^~%!]*" Then value = GetPower(value)
         value = GetMulDiv(value)
-        If value Like "*[+-]*" Then value = GetAddMiu(value)
+        If value Like "*[+`-]*" Then value = GetAddMiu(value)
         If value Like "*[,;]*" Then value = StringToMatrix(value)
         If value Like "*&*" Then value = GetLink(value)
         ' After all passes the string must be a single TmpVar key. Hashtable returns Nothing for a
@@ -287,13 +294,13 @@ Partial Module ModExpression
                         ' then system variables. A stored variable therefore hides a system
                         ' variable of the same name.
                         If Moddata.Var.ContainsKey(res) Then
-                            format = format & SetValue(Moddata.Var(res))
+                            format = format & SetValue(If(IsArray(Moddata.Var(res)), Moddata.Var(res).Clone, Moddata.Var(res)))
 
                         ElseIf TmpVar.ContainsKey(res) Then
                             format = format & res
 
                         ElseIf Moddata.SysVar.ContainsKey(res) Then
-                            format = format & SetValue(Moddata.SysVar(res))
+                            format = format & SetValue(If(IsArray(Moddata.SysVar(res)), Moddata.SysVar(res).Clone, Moddata.SysVar(res)))
                         Else
                             ' An unknown name clears TmpVar and returns the warning text in place
                             ' of an expression, so the later passes get that text.
@@ -322,7 +329,7 @@ Partial Module ModExpression
     Private Function SmallBracket(ByVal value As String)
         Dim i As Integer, cont As Boolean = False
 
-        Dim tmp, res As String, Res2
+        Dim res As String, tmp, Res2
 
         Dim j As Integer
         For i = 0 To value.Length - 1

@@ -114,7 +114,7 @@ Partial Public Class formMain
                             ' and the name moves to the front of the variable list.
                             If Var.ContainsKey(d(0)) Then
                                 Var.Remove(d(0))
-                                variable = variable.Replace(d(0), "")
+                                variable = (" " & variable & " ").Replace(" " & d(0) & " ", " ")
                             End If
                             variable = d(0) & " " & variable
                             Var.Add(d(0), v)
@@ -124,7 +124,7 @@ Partial Public Class formMain
                             If IsNumeric(v) Then
                                 If Var.ContainsKey(d(0)) Then
                                     Var.Remove(d(0))
-                                    variable = variable.Replace(d(0), "")
+                                    variable = (" " & variable & " ").Replace(" " & d(0) & " ", " ")
                                 End If
                                 variable = d(0) & " " & variable
                                 Var.Add(d(0), v)

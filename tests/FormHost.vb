@@ -9,12 +9,12 @@ Imports System.Reflection
 Module FormHost
     Public Folder As String
 
-    Public Function OpenForm(Optional ByVal fresh As Boolean = True) As formMain
+    Public Function OpenForm(Optional ByVal fresh As Boolean = True, Optional ByVal sql As String = "") As formMain
         If fresh Then
             Folder = Path.Combine(Path.GetTempPath(), "mathtool-" & Guid.NewGuid().ToString("N"))
             Directory.CreateDirectory(Path.Combine(Folder, "dll"))
             Dim sqlite As Process = Process.Start(New ProcessStartInfo("sqlite3", Path.Combine(Folder, "dll", "func.dll")) With {.UseShellExecute = False, .RedirectStandardInput = True})
-            sqlite.StandardInput.Write(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "func.sql")))
+            sqlite.StandardInput.Write(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "func.sql")) & sql)
             sqlite.StandardInput.Close()
             sqlite.WaitForExit()
         End If
@@ -26,10 +26,18 @@ Module FormHost
         Return form
     End Function
 
-    ' Types a line into the input box and presses Enter.
+    ' Types a line into the input box and presses Enter twice, as a matrix needs.
     Public Sub Enter(ByVal form As formMain, ByVal line As String)
-        form.txtInbut.Text = line & vbCrLf
+        form.txtInbut.Text = line & vbCrLf & vbCrLf
     End Sub
+
+    ' Types a line and returns its answer from the log, rows joined by ";" and columns by ",".
+    Public Function Calc(ByVal form As formMain, ByVal line As String) As String
+        Enter(form, line)
+        Dim log As String = form.Rtxtresult.Text
+        Dim rows = log.Substring(log.LastIndexOf("　=　") + 3).Trim().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Return String.Join(";", Array.ConvertAll(rows, Function(row) String.Join(",", row.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))))
+    End Function
 
     ' Runs a private member of the form, as its own event handlers do.
     Public Function Run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
