@@ -118,25 +118,27 @@ Module ModOrder
                         Next j
                         ' b becomes b/a, so a must be non-zero here.
                         b = b / a
-                        b = Math.Round(b, jd)
+                        b = Num(Math.Round(b, jd))
                         ' With t counted from 1, the grey forecast for step t is (x(0) - b/a)(1 -
                         ' e^a)e^(-a(t-1)); multiplying by e^a folds the -1 into c so zt can be
                         ' written as c*e^(-a*t). c uses the unrounded a, while b/a was rounded
                         ' first.
                         c = (x(0) - b) * (1 - Math.Exp(a))
                         c *= Math.Exp(a) '求得exp(aj)
-                        a = Math.Round(a, jd)
-                        c = Math.Round(c, jd)
+                        a = Num(Math.Round(a, jd))
+                        c = Num(Math.Round(c, jd))
                         zt = c & "*$e^(" & -a & "*t)"
                         If flag Then
                             Return zt
                         End If
+                        jdsj = x
+                        jdsj2 = xl
                     Case "line" '使用线性模型
                         sj = ab(x, xl) 'sj(0)=a,sj(1)=b
                         a = Val(sj(0))
                         b = Val(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If Not a = 0 Then
                             zt = a & "+" & b & "*t"
                         Else
@@ -153,7 +155,7 @@ Module ModOrder
                         jdsj = x
                         jdsj2 = xl
                     Case "conic" '使用二次曲线
-                        Dim rnd1, lxj2, zl3, zl4, zx, zxlxj, zxlxj2
+                        Dim rnd1, lxj2, zl3, zl4, zx, zxlxj, zxlxj2 As Decimal
                         For i = 0 To n - 1 '求出各东西的实参数
                             rnd1 += xl(i)
                             lxj2 += xl(i) ^ 2
@@ -165,8 +167,9 @@ Module ModOrder
                         Next i
                         ' Builds the quadratic normal equations as text for GetResult: rows are
                         ' split by ";" and entries by ",", and the result rows are a, b, c. The
-                        ' numbers are concatenated in the current culture's format, so a comma
-                        ' decimal separator would mix with the entry separator.
+                        ' sums are Decimal, whose text never takes E notation. The numbers are
+                        ' concatenated in the current culture's format, so a comma decimal
+                        ' separator would mix with the entry separator.
                         sj = "(" & n & "," & rnd1 & "," & lxj2 & ";" & rnd1 & "," & lxj2 & "," & zl3 & ";" & lxj2 & "," & zl3 & "," & zl4 & ")[-1]*"  '创造矩阵
                         sj &= "(" & zx & ";" & zxlxj & ";" & zxlxj2 & ")"
                         ' jd is a Byte and briefly holds the global Round so the solve runs at 8
@@ -180,9 +183,9 @@ Module ModOrder
                         a = yuce(0, 0)
                         b = yuce(1, 0)
                         c = yuce(2, 0)
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
-                        c = Math.Round(c, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
+                        c = Num(Math.Round(c, jd))
                         If Not a = 0 Then
                             zt = a & "+" & b & "*t+" & c & "*t^2"
                         Else
@@ -207,7 +210,7 @@ Module ModOrder
                         If n < 4 Then
                             Return Nothing
                         End If
-                        Dim xlj, xlj2, xlj3, xlj4, xlj5, xlj6, x_, xxl, xl2x, xl3x
+                        Dim xlj, xlj2, xlj3, xlj4, xlj5, xlj6, x_, xxl, xl2x, xl3x As Decimal
                         For i = 0 To n - 1 '求出各东西的实参数
                             xlj += xl(i)
                             xlj2 += xl(i) ^ 2
@@ -220,10 +223,6 @@ Module ModOrder
                             xl2x += (xl(i) ^ 2) * x(i)
                             xl3x += (xl(i) ^ 3) * x(i)
                         Next i
-                        ' CStr writes large doubles in E notation (such as "2.5E+15"); this turns
-                        ' it into "2.5*10^15" for the expression text. Only the sum of sixth
-                        ' powers, the largest sum, is rewritten.
-                        If xlj6 Like "*E+*" Then xlj6 = CStr(xlj6).Replace("E+", "*10^")
                         sj = "(" & n & "," & xlj & "," & xlj2 & "," & xlj3 & ";" & xlj & "," & xlj2 & "," & xlj3 & "," & xlj4 & ";" & xlj2 & "," & xlj3 & "," & xlj4 & "," & xlj5 & ";" & xlj3 & "," & xlj4 & "," & xlj5 & "," & xlj6 & ")[-1]*"
                         sj &= "(" & x_ & ";" & xxl & ";" & xl2x & ";" & xl3x & ")" '创建矩阵
                         jd = Round
@@ -235,10 +234,10 @@ Module ModOrder
                         b = yuce(1, 0)
                         c = yuce(2, 0)
                         d = yuce(3, 0)
-                        a = Val(Math.Round(a, jd)) '删除浮点误差
-                        b = Val(Math.Round(b, jd))
-                        c = Val(Math.Round(c, jd))
-                        d = Val(Math.Round(d, jd))
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
+                        c = Num(Math.Round(c, jd))
+                        d = Num(Math.Round(d, jd))
                         If Not a = 0 Then
                             zt = a & "+" & b & "*t+" & c & "*t^2+" & d & "*t^3"
                         Else
@@ -259,8 +258,8 @@ Module ModOrder
                         sj = ab(x, lx)
                         a = Val(sj(0))
                         b = Val(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         zt = a & "+" & b & "*ln(t)"
                         zt = zt.Replace("+0*ln(t)", "") '删去多余的
                         zt = zt.Replace("+1*", "+") '优化方程，删除多余的数值，如：+1*
@@ -277,8 +276,8 @@ Module ModOrder
                         sj = ab(lnx, xl)
                         a = Math.Exp(sj(0))
                         b = Math.Exp(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If a = 0 OrElse b = 0 Then
                             zt = "0"
                         Else
@@ -310,8 +309,8 @@ Module ModOrder
                         sj = ab(lnx, ebxj_) 'sj(0)=a,sj(1)=b
                         a = Math.Exp(sj(0))
                         b = Math.Exp(sj(1))
-                        a = Val(Math.Round(a, jd)) '删除浮点误差
-                        b = Val(Math.Round(b, jd))
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If a = 0 OrElse b = 0 Then Return ""
                         If b = 1 Then '去除多余位数
                             zt = a
@@ -338,8 +337,8 @@ Module ModOrder
                         sj = ab(x, ebxj_) 'sj(0)=a,sj(1)=b
                         a = Val(sj(0))
                         b = Val(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If Not a = 0 Then
                             zt = a & "+" & b & "/t"
                         Else
@@ -358,8 +357,8 @@ Module ModOrder
                         sj = ab(lnx, lx)
                         a = Math.Exp(Val(sj(0))) '使用幂曲线，a
                         b = Val(sj(1)) '求得幂曲线，b
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If Not a = 1 Then
                             If b > 0 And Not b = 1 Then
                                 zt = a & "*t^" & b
@@ -388,8 +387,8 @@ Module ModOrder
                         sj = ab(lnx, xl)
                         a = Math.Exp(Val(sj(0))) '使用指数曲线，a
                         b = Val(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If Not a = 1 Then
                             If Not b = 1 Then
                                 zt = a & "*$e^(" & b & "*t)"
@@ -421,8 +420,8 @@ Module ModOrder
                         sj = ab(lnx, ebxj_) '执行指数分配
                         a = Math.Exp(Val(sj(0))) '使用指数曲线，a
                         b = Val(sj(1))
-                        a = Math.Round(a, jd) '删除浮点误差
-                        b = Math.Round(b, jd)
+                        a = Num(Math.Round(a, jd)) '删除浮点误差
+                        b = Num(Math.Round(b, jd))
                         If Not a = 1 Then
                             If Not b = 1 Then
                                 zt = a & "*$e^(" & b & "/t)"
@@ -453,11 +452,11 @@ Module ModOrder
                         ' Fits 1/x = a + b*e^(-t); ebxj already holds e^(-t) for each time, and
                         ' every value must be non-zero.
                         sj = ab(zxj, ebxj) '执行S曲线分配
-                        a = Val(Math.Round(sj(0), jd)) '删除浮点误差
-                        b = Val(Math.Round(sj(1), jd))
+                        a = Num(Math.Round(sj(0), jd)) '删除浮点误差
+                        b = Num(Math.Round(sj(1), jd))
                         If b = 1 Then
                             If Not a = 0 Then
-                                zt = "1/(" & a & "+*$e^(-t))"
+                                zt = "1/(" & a & "+$e^(-t))"
                             Else
                                 zt = "1/$e^(-t)"
                             End If
@@ -499,8 +498,8 @@ Module ModOrder
                         Next i
                         ' Fits 1/x = a + b/t; a zero time or value gives an empty string.
                         sj = ab(zxj, ebxj_) '执行指数分配
-                        a = Val(Math.Round(sj(0), jd)) '删除浮点误差
-                        b = Val(Math.Round(sj(1), jd))
+                        a = Num(Math.Round(sj(0), jd)) '删除浮点误差
+                        b = Num(Math.Round(sj(1), jd))
                         zt = "1/(" & a & "+" & b & "/t)"
                         zt = zt.Replace("(0+", "(")
                         zt = zt.Replace("+-", "-")
@@ -541,6 +540,13 @@ Module ModOrder
             End If
         End If
     End Function
+    ' A coefficient for the equation text: a Decimal's text never takes the E notation that
+    ' GetResult can't read. NaN and infinity stay as they are.
+    Private Function Num(ByVal value As Double) As Object
+        If Double.IsNaN(value) OrElse Double.IsInfinity(value) Then Return value
+        Return CDec(value)
+    End Function
+
     '误差处理模块
     Private Sub checkout(ByVal vx As Object, ByVal vt As Object, ByVal curve As String, ByVal n As Integer)
         ' Evaluates the curve at each time in vt, lists data, curve values and residuals in padded
@@ -731,10 +737,9 @@ Module ModOrder
                 ReDim total(2)
                 ReDim mean(2)
                 ReDim temp(2)
-                ' Round - 2 is passed to Math.Round as a digit count, so Round must be at least 2
-                ' here.
+                ' Round - 2, at least 0, is passed to Math.Round as a digit count.
                 length += Round 'Round计算精度
-                buf = "实际数据："
+                buf = "实际数据：" & CStr(z(0)).PadRight(length, " ")
                 If flag Then '判断是不是满足求比率的情况
                     total(0) = 0
                     For i = 1 To index - 1
@@ -742,7 +747,7 @@ Module ModOrder
                         total(0) = total(0) + roi(0, i)
                         ' Each ratio is added to total before it is rounded, so the mean uses
                         ' exact ratios but the spread below uses rounded ones.
-                        roi(0, i) = Math.Round(roi(0, i), Round - 2)
+                        roi(0, i) = Math.Round(roi(0, i), Math.Max(Round - 2, 0))
                     Next
                     mean(0) = total(0) / (index - 1)
                     total(0) = 0
@@ -751,7 +756,7 @@ Module ModOrder
                         total(0) = total(0) + (roi(0, i) - mean(0)) ^ 2
                     Next
                     mean(0) = Math.Sqrt(total(0) / (index - 1))
-                    roi(0, 0) = Math.Round(mean(0), Round - 2)
+                    roi(0, 0) = Math.Round(mean(0), Math.Max(Round - 2, 0))
                     temp(0) = "一阶比率："
                     For i = 0 To index - 1
                         temp(0) += (roi(0, i).ToString() & " ").PadRight(length, " ") ' 整理显示结果
@@ -773,7 +778,7 @@ Module ModOrder
                     total(0) = total(0) + (roi(0, i) - mean(0)) ^ 2
                 Next
                 mean(0) = Math.Sqrt(total(0) / (index - 1))
-                roi(0, 0) = Math.Round(mean(0), Round - 2)
+                roi(0, 0) = Math.Round(mean(0), Math.Max(Round - 2, 0))
                 ' Example: data 1, 4, 9, 16 give first differences 3, 5, 7 (mean 5, standard
                 ' deviation sqrt(8/3), about 1.633), second differences 2, 2 and a third
                 ' difference of 0.
@@ -787,7 +792,7 @@ Module ModOrder
                     total(1) = total(1) + (roi(1, i) - mean(1)) ^ 2
                 Next
                 mean(1) = Math.Sqrt(total(1) / (index - 2)) '求方差
-                roi(1, 0) = Math.Round(mean(1), Round - 2)
+                roi(1, 0) = Math.Round(mean(1), Math.Max(Round - 2, 0))
                 For i = 3 To index - 1
                     roi(2, i) = roi(1, i) - roi(1, i - 1)
                     total(2) = total(2) + roi(2, i)
@@ -798,7 +803,7 @@ Module ModOrder
                     total(2) = total(2) + (roi(2, i) - mean(2)) ^ 2
                 Next
                 mean(2) = Math.Sqrt(total(2) / (index - 3))
-                roi(2, 0) = Math.Round(mean(2), Round - 2)
+                roi(2, 0) = Math.Round(mean(2), Math.Max(Round - 2, 0))
                 temp(0) = "一阶差分："
                 temp(1) = "二阶差分："
                 temp(2) = "三阶差分："
@@ -846,7 +851,7 @@ Module ModOrder
                         For i = 0 To w
                             For j = 0 To h
                                 If Not value(i, j) = 0 Then
-                                    zt &= value(0, j) & "*" & var & (j + 1) & "+"
+                                    zt &= value(i, j) & "*" & var & (j + 1) & "+"
                                 End If
                             Next
                             zt = Left(zt, Len(zt) - 1) & "=0"
@@ -958,10 +963,10 @@ Module ModOrder
                 Dim zc, z1
                 Dim data1, data2
                 If IsNumeric(first) And IsNumeric(second) And IsNumeric(third) Then
-                    ' With a zero x^2 coefficient, the other two parts go to the two-part form and
-                    ' this call ends, so nothing below runs.
+                    ' With a zero x^2 coefficient, b*x + c = 0 goes to the two-part form as b*x = -c
+                    ' and this call ends, so nothing below runs.
                     If first = 0 Then '解一元一次方程
-                        equation(second & "," & third, var)
+                        equation(second & "," & -third, var)
                         Exit Sub
                     End If
                     zt = "解方程：" & xe(0) & "*" & var & "^2+" & xe(1) & "*" & var & "+" & xe(2) & "=0"
@@ -1021,15 +1026,15 @@ Module ModOrder
         zt = zt.Replace("+1*", "+")
         zt = zt.Replace("-1*", "-")
         zt = zt.Replace("+0*" & var, "")
-        zt = zt.Replace("+0", "")
+        zt = System.Text.RegularExpressions.Regex.Replace(zt, "\+0(?![\d.])", "")
         zt = zt.Replace("+=", "=")
         zt = zt.Replace("：1*", "：")
         zt = zt.Replace("+-", "-")
         jg = jg.Replace("+-", "-")
         jg = jg.Replace("+1*", "+")
         jg = jg.Replace("-1*", "-")
-        jg = jg.Replace("0-", "-")
-        jg = jg.Replace("0+", "")
+        jg = jg.Replace("=0-", "=-")
+        jg = jg.Replace("=0+", "=")
         result = result & vbCrLf & zt & zsx & vbCrLf & jg
     End Sub
 End Module

@@ -33,7 +33,7 @@ Module FormHost
 
     ' Types a line and returns its answer from the log, rows joined by ";" and columns by ",".
     Public Function Calc(ByVal form As formMain, ByVal line As String) As String
-        Enter(form, line)
+        Assert.Null(Answer(DialogResult.OK, Sub() Enter(form, line)))
         Dim log As String = form.Rtxtresult.Text
         Dim rows = log.Substring(log.LastIndexOf("　=　") + 3).Trim().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
         Return String.Join(";", Array.ConvertAll(rows, Function(row) String.Join(",", row.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))))
@@ -51,15 +51,14 @@ Module FormHost
         Next
     End Sub
 
-    ' Answers the next message box with the given button and returns its text.
+    ' Runs an action, answering each message box it shows with the given button; returns their texts.
     Public Function Answer(ByVal result As DialogResult, ByVal action As Action) As String
         Dim text As String = Nothing
         Dim timer As New Timer() With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each open As Form In Application.OpenForms
-                                       If open.GetType().Name = "MessageBoxForm" Then
-                                           text = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(open)
-                                           timer.Stop()
+                                       If open.GetType().Name = "MessageBoxForm" AndAlso open.Visible Then
+                                           text &= open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(open) & vbLf
                                            open.DialogResult = result
                                            Return
                                        End If
