@@ -46,8 +46,8 @@ Public Class drawimg
         drawXY()
 
         ' From here x and y hold the pixel position of the moved origin, and vy is subtracted
-        ' because screen y grows downward. The fields keep this shifted value after draw returns,
-        ' and drawline and drawtxt take their bounds from 2*x and 2*y.
+        ' because screen y grows downward. The fields keep this shifted value after draw returns;
+        ' drawtxt takes its bounds from 2*x and 2*y, drawline from the picture's size.
         x = x + vx
         y = y - vy
         Select Case kind
@@ -78,7 +78,7 @@ Public Class drawimg
                     funstr = funstr.Replace("=0x", "=")
                     funstr = funstr.Replace("=+", "=")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     drawtxt(b, x, y - fy * py, Color.Gray) '纵截距
                     ' When a is 0 these Single divisions give Infinity or NaN instead of raising
                     ' an exception.
@@ -111,7 +111,7 @@ Public Class drawimg
                     funstr = funstr.Replace("+1x", "+x")
                     funstr = funstr.Replace("-1x", "-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("二次方程" & funstr, 20, 20, Color.Gray)
                         ' Worked example: a = 1, b = -2, c = -3 gives vertex x = 1 and vertex y =
@@ -179,11 +179,11 @@ Public Class drawimg
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("对数方程" & funstr, 20, 20, Color.Gray)
                         Select Case a
-                            Case Is > 0
+                            Case Is > 1
                                 drawtxt("单调递增", 20, 40, Color.Gray)
                                 drawtxt("曲线与x轴交于" & 1, 20, 60, Color.Gray)
-                            Case Is < 0
-                                drawtxt("单调递增", 20, 40, Color.Gray)
+                            Case Is < 1
+                                drawtxt("单调递减", 20, 40, Color.Gray)
                                 drawtxt("曲线与x轴交于" & 1, 20, 60, Color.Gray)
                             Case 0
                         End Select
@@ -204,11 +204,11 @@ Public Class drawimg
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("指数方程" & funstr, 20, 20, Color.Gray)
                         Select Case a
-                            Case Is > 0
+                            Case Is > 1
                                 drawtxt("单调递增", 20, 40, Color.Gray)
                                 drawtxt("曲线与y轴交于" & 1, 20, 60, Color.Gray)
-                            Case Is < 0
-                                drawtxt("单调递增", 20, 40, Color.Gray)
+                            Case Is < 1
+                                drawtxt("单调递减", 20, 40, Color.Gray)
                                 drawtxt("曲线与y轴交于" & 1, 20, 60, Color.Gray)
                             Case 0
                         End Select
@@ -293,7 +293,7 @@ Public Class drawimg
                     funstr = funstr.Replace("sin(1x", "sin(x")
                     funstr = funstr.Replace("sin(-1x", "sin(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("正弦函数" & funstr, 20, 20, Color.Gray)
                         ' The period is printed as a multiple of π: b = 2 gives "T=1∏", meaning
@@ -324,7 +324,7 @@ Public Class drawimg
                     funstr = funstr.Replace("cos(-1x", "cos(-x")
 
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("余弦函数" & funstr, 20, 20, Color.Gray)
                         drawtxt("周期 T=" & 2 / b & "∏", 20, 40, Color.Gray)
@@ -354,7 +354,7 @@ Public Class drawimg
                     funstr = funstr.Replace("tg(-1x", "tg(-x")
 
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("正切函数" & funstr, 20, 20, Color.Gray)
                         drawtxt("周期 T=" & 1 / b & "∏", 20, 40, Color.Gray)
@@ -368,11 +368,11 @@ Public Class drawimg
                     For j = xs To xe Step 0.01
                         i = j + 0.01
                         xa = x + j * px
-                        ' When tan(bx+c) or fy is 0 the quotient is Infinity, and drawline skips
-                        ' the segment.
-                        ya = y - (1 / (fy * Math.Tan(b * j + c))) * py
+                        ' When tan(bx+c) is 0 the quotient is Infinity, and drawline skips the
+                        ' segment.
+                        ya = y - (fy / Math.Tan(b * j + c)) * py
                         xb = x + i * px
-                        yb = y - (1 / (fy * Math.Tan(b * i + c))) * py
+                        yb = y - (fy / Math.Tan(b * i + c)) * py
                         drawline(xa, ya, xb, yb, color)
                     Next
                     funstr = "f(x)=" & a & "ctg(" & b & "x+" & c & ")"
@@ -382,7 +382,7 @@ Public Class drawimg
                     funstr = funstr.Replace("tg(-1x", "tg(-x")
 
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("余切函数" & funstr, 20, 20, Color.Gray)
                         drawtxt("周期 T=" & 1 / b & "∏", 20, 40, Color.Gray)
@@ -416,7 +416,7 @@ Public Class drawimg
                     funstr = funstr.Replace("sec(-1x", "sec(-x")
 
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("正割函数" & funstr, 20, 20, Color.Gray)
                         drawtxt("周期 T=" & 2 / b & "∏", 20, 40, Color.Gray)
@@ -446,7 +446,7 @@ Public Class drawimg
                     funstr = funstr.Replace("csc(1x", "csc(x")
                     funstr = funstr.Replace("csc(-1x", "csc(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("余割函数" & funstr, 20, 20, Color.Gray)
                         drawtxt("周期 T=" & 2 / b & "∏", 20, 40, Color.Gray)
@@ -464,7 +464,7 @@ Public Class drawimg
                     funstr = funstr.Replace("arc sin(1x", "arc sin(x")
                     funstr = funstr.Replace("arc sin(-1x", "arc sin(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         ' With the message box checked, xs and xe are replaced by the domain where
@@ -482,7 +482,7 @@ Public Class drawimg
                             xs = (1 - c) / b
                             xe = (-1 - c) / b
                         End If
-                        drawtxt("值域(-" & a & "∏," & a & "∏)", 20, 60, Color.Gray)
+                        drawtxt("值域(-" & Math.Abs(a / 2) & "∏," & Math.Abs(a / 2) & "∏)", 20, 60, Color.Gray)
                     End If
 
                     For j = xs To xe Step 0.01
@@ -506,7 +506,7 @@ Public Class drawimg
                     funstr = funstr.Replace("arc cos(1x", "arc cos(x")
                     funstr = funstr.Replace("arc cos(-1x", "arc cos(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         ' Same domain replacement as for the inverse sine; Acos is NaN outside
@@ -520,7 +520,7 @@ Public Class drawimg
                             xs = (1 - c) / b
                             xe = (-1 - c) / b
                         End If
-                        drawtxt("值域(0," & a * 2 & "∏)", 20, 60, Color.Gray)
+                        drawtxt("值域(0," & a & "∏)", 20, 60, Color.Gray)
                     End If
 
                     For j = xs To xe Step 0.01
@@ -551,13 +551,13 @@ Public Class drawimg
                     funstr = funstr.Replace("arc tg(1x", "arc tg(x")
                     funstr = funstr.Replace("arc tg(-1x", "arc tg(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于点(0,0)对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("值域(-" & Math.Abs(a / 2) & "∏," & Math.Abs(a / 2) & "∏)", 20, 40, Color.Gray)
                     End If
@@ -569,9 +569,9 @@ Public Class drawimg
                     For j = xs To xe Step 0.01
                         i = j + 0.01
                         xa = x + j * px
-                        ya = y - (1 / (a * Math.Atan(b * j + c))) * py
+                        ya = y - a * (Math.PI / 2 - Math.Atan(b * j + c)) * py
                         xb = x + i * px
-                        yb = y - (1 / (a * Math.Atan(b * i + c))) * py
+                        yb = y - a * (Math.PI / 2 - Math.Atan(b * i + c)) * py
                         drawline(xa, ya, xb, yb, color)
                     Next
                     funstr = "f(x)=" & a & "arc ctg(" & b & "x+" & c & ")"
@@ -580,14 +580,14 @@ Public Class drawimg
                     funstr = funstr.Replace("arc ctg(1x", "arc ctg(x")
                     funstr = funstr.Replace("arc ctg(-1x", "arc ctg(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递减", 20, 40, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于点(0,0)对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
                         drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
@@ -614,14 +614,14 @@ Public Class drawimg
                     funstr = funstr.Replace("shx(1x", "shx(x")
                     funstr = funstr.Replace("shx(-1x", "shx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递增", 20, 40, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于原点对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
                         drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
@@ -648,7 +648,7 @@ Public Class drawimg
                     funstr = funstr.Replace("chx(1x", "chx(x")
                     funstr = funstr.Replace("chx(-1x", "chx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("值域[" & a & ",+∞)", 20, 40, Color.Gray)
@@ -658,9 +658,9 @@ Public Class drawimg
                             drawtxt("当x<0时,单调递减", 20, 100, Color.Gray)
                             drawtxt("当x>0时,单调递增", 20, 120, Color.Gray)
                         Else
-                            drawtxt("图像关于直线x=" & -b / c & "对称", 20, 80, Color.Gray)
-                            drawtxt("当x<" & -b / c & "时,单调递减", 20, 100, Color.Gray)
-                            drawtxt("当x>" & -b / c & "时,单调递增", 20, 120, Color.Gray)
+                            drawtxt("图像关于直线x=" & -c / b & "对称", 20, 80, Color.Gray)
+                            drawtxt("当x<" & -c / b & "时,单调递减", 20, 100, Color.Gray)
+                            drawtxt("当x>" & -c / b & "时,单调递增", 20, 120, Color.Gray)
                         End If
 
                     End If
@@ -684,14 +684,14 @@ Public Class drawimg
                     funstr = funstr.Replace("thx(1x", "thx(x")
                     funstr = funstr.Replace("thx(-1x", "thx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递增", 20, 40, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于原点对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
                         drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
@@ -718,14 +718,14 @@ Public Class drawimg
                     funstr = funstr.Replace("arc shx(1x", "arc shx(x")
                     funstr = funstr.Replace("arc shx(-1x", "arc shx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递增", 20, 40, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于原点对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
                         drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
@@ -752,7 +752,7 @@ Public Class drawimg
                     funstr = funstr.Replace("arc chx(1x", "arc chx(x")
                     funstr = funstr.Replace("arc chx(-1x", "arc chx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("定义域(" & (1 - c) / b & ",+∞)", 20, 40, Color.Gray)
@@ -780,14 +780,14 @@ Public Class drawimg
                     funstr = funstr.Replace("arc thx(1x", "arc thx(x")
                     funstr = funstr.Replace("arc thx(-1x", "arc thx(-x")
                     funstr = funstr.Replace("+-", "-")
-                    funstr = funstr.Replace("+0", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "\+0(?![\d.])x?", "")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递增", 20, 40, Color.Gray)
                         If c = 0 Then
                             drawtxt("图像关于原点对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -b / c & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
                         drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
                         drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
@@ -915,10 +915,10 @@ Public Class drawimg
                     ' "-0" must be removed before the "(x)" and "(y)" replacements can match. For
                     ' a = b = 0, c = 1 the text goes "(x-0)^2+(y-0)^2=1^2" → "(x)^2+(y)^2=1^2" →
                     ' "x^2+y^2=1^2" → "x^2+y^2=1".
-                    funstr = funstr.Replace("-0", "")
+                    funstr = funstr.Replace("-0)", ")")
                     funstr = funstr.Replace("(x)", "x")
                     funstr = funstr.Replace("(y)", "y")
-                    funstr = funstr.Replace("--", "-")
+                    funstr = funstr.Replace("--", "+")
                     funstr = funstr.Replace("1^2", "1")
                     If frm.CHBMsg.Checked = True Then
                         drawtxt("圆方程：" & funstr, 20, 20, Color.Gray)
@@ -934,7 +934,7 @@ Public Class drawimg
                 Dim cp As Single
                 If a > 0 And b > 0 Then
                     funstr = "x^2/" & a ^ 2 & "+y^2/" & b ^ 2 & "=1"
-                    funstr = funstr.Replace("/1", "")
+                    funstr = System.Text.RegularExpressions.Regex.Replace(funstr, "/1(?![\d.])", "")
                     '定义域
                     'x范围是 -a 到 a
                     '定义域
@@ -961,7 +961,7 @@ Public Class drawimg
                             drawline(x + a ^ 2 / cp * px, y - b * py, x + a ^ 2 / cp * px, y + b * py, color)
                             funstr = ""
                         Else
-                            drawtxt("顶点：A1(0," & -a & "),A2(0," & a & "),B1(" & -b & ",0),B2(" & b & ",0)", 20, 40, Color.Gray)
+                            drawtxt("顶点：A1(0," & -b & "),A2(0," & b & "),B1(" & -a & ",0),B2(" & a & ",0)", 20, 40, Color.Gray)
                             drawtxt("A1", x - a * px, y + 3, Color.Gray)
                             drawtxt("A2", x + a * px, y + 3, Color.Gray)
                             drawtxt("B1", x, y - b * py - 3, Color.Gray)
@@ -1109,7 +1109,7 @@ Public Class drawimg
                             drawtxt("F1", x, y - ct * px, Color.Gray)
                             drawtxt("F2", x, y + ct * px - 5, Color.Gray)
                             drawtxt("焦距：|F1F2|=" & 2 * ct, 20, 80, Color.Gray)
-                            drawtxt("离心率：e=" & ct / b, 20, 100, Color.Gray)
+                            drawtxt("离心率：e=" & ct / a, 20, 100, Color.Gray)
                             drawtxt("准线：y=±" & a ^ 2 / ct, 20, 120, Color.Gray)
                             drawline(x - a * px, y - (a ^ 2 / ct) * py, x + a * px, y - (a ^ 2 / ct) * py, Color.Gray)
                             drawline(x - a * px, y + (a ^ 2 / ct) * py, x + a * px, y + (a ^ 2 / ct) * py, Color.Gray)
@@ -1269,12 +1269,11 @@ Public Class drawimg
         Dim myPen As New Pen(System.Drawing.Color.Blue, Int(frm.cmbbs.Text))
         myPen.Color = color
 
-        ' A segment is drawn only when x1 lies strictly between 0 and 2*x and both y1 and y2 lie
-        ' strictly between 0 and 2*y. Every comparison with NaN is false and Infinity fails the
+        ' A segment is drawn only when both ends lie strictly inside the picture. Every comparison with NaN is false and Infinity fails the
         ' upper bound. So points that come from the log of a non-positive number, the root of a
         ' negative or a division by zero in the plotting loops are dropped here, with no error
         ' raised.
-        If (x1 > 0) And (x1 < 2 * x) And (x1 > 0) And (x1 < 2 * x) And (y1 > 0) And (y1 < 2 * y) And (y2 > 0) And (y2 < 2 * y) Then '失能自动溢出处理
+        If (x1 > 0) And (x1 < frm.Pic.Width) And (x2 > 0) And (x2 < frm.Pic.Width) And (y1 > 0) And (y1 < frm.Pic.Height) And (y2 > 0) And (y2 < frm.Pic.Height) Then '失能自动溢出处理
             g.DrawLine(myPen, x1, y1, x2, y2)
         End If
     End Sub

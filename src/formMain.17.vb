@@ -57,36 +57,36 @@ Partial Public Class formMain
             TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 6
             TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 6
         ElseIf ss = "反正弦函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
         ElseIf ss = "反余弦函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
         ElseIf ss = "反正切函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 3
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 3
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 3
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 3
         ElseIf ss = "反余切函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 5
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 5
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 5
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 5
         ElseIf ss = "双曲正弦函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 2
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 2
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 2
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 2
         ElseIf ss = "双曲余弦函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 2
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 2
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 2
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 2
         ElseIf ss = "双曲正切函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 4
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 4
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
         ElseIf ss = "反双曲正弦函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 4
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 4
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
         ElseIf ss = "反双曲余弦函数" Then
-            ' This range starts at C/B itself and extends only upward, by 4.
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text)
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+            ' This range starts at -C/B itself and extends only upward, by 4.
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text)
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
         ElseIf ss = "反双曲正切函数" Then
-            TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-            TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+            TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+            TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
         End If
     End Sub
 

@@ -35,37 +35,37 @@ Partial Public Class formMain
                 TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 2 * 3
                 TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 2 * 3
             Case "反正弦函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
             Case "反余弦函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
             Case "反正切函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 3
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 3
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 3
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 3
             Case "反余切函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 5
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 5
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 5
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 5
             Case "双曲正弦函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 2
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 2
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 2
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 2
             Case "双曲余弦函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 2
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 2
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 2
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 2
             Case "双曲正切函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 4
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 4
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
             Case "反双曲正弦函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 4
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 4
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
             Case "反双曲余弦函数"
-                ' Only this case starts at c / b itself rather than below it, which gives a
+                ' Only this case starts at -c / b itself rather than below it, which gives a
                 ' one-sided range of width 4.
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text)
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 4
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text)
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 4
             Case "反双曲正切函数"
-                TxtXS.Text = Val(TxtC.Text) / Val(TxtB.Text) - 1
-                TxtXE.Text = Val(TxtC.Text) / Val(TxtB.Text) + 1
+                TxtXS.Text = -Val(TxtC.Text) / Val(TxtB.Text) - 1
+                TxtXE.Text = -Val(TxtC.Text) / Val(TxtB.Text) + 1
         End Select
     End Sub
 
@@ -227,8 +227,8 @@ Partial Public Class formMain
                         x2 = x1 + 0.1
                         x2 = Math.Round(x2, 5)
                         '求出自变量的新值
-                        x1new = Fory + x1 * X
-                        x2new = Fory + x2 * X
+                        x1new = Fory + dx + x1 * X
+                        x2new = Fory + dx + x2 * X
 
                         '求出x1处的函数值
                         c = SetValue(x1)
@@ -245,10 +245,10 @@ Partial Public Class formMain
                         '验证表达式的是否为数值
                         If IsNumeric(y1new) And IsNumeric(y2new) Then
                             '将函数值换算为绘图坐标
-                            y1new = forx - y1new * Y
+                            y1new = forx - dy - y1new * Y
                             ' Screen y grows downward, so the value is subtracted from the centre.
                             ' Example: value 1 with Y 67.3 and forx 200 gives pixel 132.7.
-                            y2new = forx - y2new * Y
+                            y2new = forx - dy - y2new * Y
                             mydraw.drawline(x1new, y1new, x2new, y2new, SelectColor.Color)
                         End If
                     Next x1

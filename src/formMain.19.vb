@@ -25,7 +25,7 @@ Partial Public Class formMain
             express = dope(kkz(k), kz(0), "", True)
             ' Only results that are neither empty nor a plain number are listed as candidate
             ' curves.
-            If express <> "" And Not IsNumeric(express) Then
+            If express <> "" And Not IsNumeric(express) And Not express Like "*NaN*" Then
                 ClbDeop.Items.Add(express)
                 ' Turns semicolons and runs of spaces into single commas, longest runs first, e.g.
                 ' "1;2  3" becomes "1,2,3". Running it again on later passes changes nothing.
@@ -69,7 +69,8 @@ Partial Public Class formMain
         Dim b, a As Single
         Dim stX, stY As Integer
         Dim g As Graphics
-        Dim ya, yb As Single
+        ' Object, so an error text from GetResult reaches the IsNumeric checks.
+        Dim ya, yb
         b = 1 'X方向缩小的倍数，可给予参数化
         a = 1
         Dim P As New Pen(Color.Gray, Int(cmbbs.Text))
@@ -139,7 +140,7 @@ Partial Public Class formMain
         k = Val(TxtYmv.Text)
         ' Shifts every plotted point so the smallest value lands 50 pixels above the x axis: for v
         ' = minimum, ya = (hy - 50) - 50 = hy - 100.
-        kkx = (kkx + k) * sa / b - 50
+        kkx = kkx * sa / b - 50
         ' TD still holds the value count here, so the curve runs from t = 1 to HowMany plus the
         ' count, past the data.
         howm = CDbl(howm) + TD
@@ -152,7 +153,7 @@ Partial Public Class formMain
                 Pty = 50 + ((sxd + Val(TxtXmv.Text)) * py) / a
                 ya = (hy - 50) - ((bk(TD) + k) * sa / b) + kkx
                 yb = (hy - 50) - ((bk(sxd) + k) * sa / b) + kkx
-                g.DrawLine(P, Ptx, ya, Pty, yb)
+                g.DrawLine(P, Ptx, CSng(ya), Pty, CSng(yb))
                 g.DrawString(bk(TD), New Font("Times New Roman", 8), SB, 10, ya - 5)
                 g.DrawString(sxd, New Font("Times New Roman", 8), SB, Ptx, hy - 40)
             Next TD
@@ -195,7 +196,7 @@ Partial Public Class formMain
                 If IsNumeric(ya) And IsNumeric(yb) Then
                     ya = (hy - 50) - ((ya + k) * sa / b) + kkx
                     yb = (hy - 50) - ((yb + k) * sa / b) + kkx
-                    g.DrawLine(P, Ptx, ya, Pty, yb)
+                    g.DrawLine(P, Ptx, CSng(ya), Pty, CSng(yb))
                 End If
             Next TD
             If CHBMsg.Checked Then
