@@ -442,6 +442,8 @@ Partial Public Class formMain
     End Sub
 
     Private Sub showmenu()
+        ' Clearing can raise AfterSelect, which opens and closes the connection itself.
+        Tv1.Nodes.Clear()
         Call OpenConn()
         Dim sql As String
         ' Ordering by kind adds each parent before its children. Top-level kinds must run 10, 11,
@@ -450,7 +452,6 @@ Partial Public Class formMain
         Dim comm As OleDbCommand = New OleDbCommand(sql, conn)
         Dim dr As OleDbDataReader = comm.ExecuteReader()
         Dim i As Integer, j As Integer, kind As Integer
-        Tv1.Nodes.Clear()
         While dr.Read()
             kind = dr("kind")
             Select Case kind

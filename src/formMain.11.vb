@@ -266,10 +266,10 @@ Partial Public Class formMain
                 If CType(dr("addtime"), String).Substring(0, 10) = CType(Now(), String).Substring(0, 10) Then
                     txt1 = CType(dr("result"), String)
                     ' If the session text already begins with today's stored text, the full text
-                    ' is inserted as a new row. Otherwise it is appended to today's row.
+                    ' replaces today's row. Otherwise it is appended to today's row.
                     If result.StartsWith(txt1) Then
                         txt2 = result
-                        sql = "insert into result (result) values (?)"
+                        sql = "update  result set result =? where id=" & dr("id")
                     Else
                         txt2 = txt1 & result
                         sql = "update  result set result =? where id=" & dr("id")

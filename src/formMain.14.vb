@@ -372,16 +372,16 @@ Partial Public Class formMain
             kind = reader("kind") + 1
         End If
         reader.Close()
-        ' A kind below 140000 means the category was a four-digit block. The formula name is first
+        ' A kind below 140000 means the category was a four-digit block. The typed category is first
         ' stored as a new category row, and the function then gets that kind times 100 with the
-        ' suffix "00".
+        ' letter of the new category and the suffix "00".
         If kind < 140000 Then
             sql = "insert into treeviewmenu (title,kind)"
             sql = sql & " values (?," & kind & ")"
-            kind *= 100 : n = kind.ToString.Substring(4, 2)
-            funcbuild = letter & "00@("
+            kind *= 100 : n = kind.ToString.Substring(2, 2)
+            funcbuild = shuzi(n) & "00@("
             cmd = New OleDbCommand(sql, conn)
-            cmd.Parameters.AddWithValue("?", formulaname)
+            cmd.Parameters.AddWithValue("?", title)
             cmd.ExecuteNonQuery()
         Else
             ' The last two digits of the kind become part of the internal name: kind 140106 under
@@ -457,15 +457,15 @@ Partial Public Class formMain
                 Return
             ElseIf func(0, i) Like funcname & "*" Then
                 ct = ct & func(0, i).Replace("(", "") & " "
-                ' Button states change here only while LblConstId is empty.
-                If LblConstId.Text = "" Then
-                    btnFuncEdit.Enabled = False
-                    BtnFuncMod.Enabled = False
-                    BtnFuncDel.Enabled = False
-                    btnAddFunc.Enabled = True
-                End If
             End If
         Next
+        ' A new name can be added. Button states change here only while LblFuncId is empty.
+        If LblFuncId.Text = "" Then
+            btnFuncEdit.Enabled = False
+            BtnFuncMod.Enabled = False
+            BtnFuncDel.Enabled = False
+            btnAddFunc.Enabled = True
+        End If
         ' The list of related names is shown only when it is longer than three characters.
         If Len(ct) > 3 Then
             showStatus("提示信息>>>与" & funcname & "的相关函数名：" & ct)
@@ -507,7 +507,7 @@ Partial Public Class formMain
         Dim varname As String = txtAddConstname.Text.Trim
         ' The stored symbol always starts with "$". An empty logo leaves only "$", which the check
         ' below rejects.
-        Dim varlogo As String = "$" & txtAddConstLogo.Text.Trim
+        Dim varlogo As String = "$" & txtAddConstLogo.Text.Trim.ToLower
         Dim varvalue As String = txtAddConstValue.Text.Trim
         Dim txt As String = txtAddConstUsed.Text
         Dim kind As Integer

@@ -50,9 +50,8 @@ Partial Public Class formMain
                 Pnlinbut.Visible = True
                 Call OpenConn()
                 Dim sqlsearch9 As String
-                ' Both bounds are exclusive, so only kinds 140001 to 149999 count as user
-                ' formulas. Newest entries are listed first.
-                sqlsearch9 = "select title,funcname,func,funcparm from treeviewmenu where kind>140000 and kind<150000 order by addtime desc"
+                ' Kinds 140000 to 149999 count as user formulas. Newest entries are listed first.
+                sqlsearch9 = "select title,funcname,func,funcparm from treeviewmenu where kind>=140000 and kind<150000 order by addtime desc"
                 Dim comdsearch9 As System.Data.OleDb.OleDbCommand
                 comdsearch9 = New System.Data.OleDb.OleDbCommand(sqlsearch9, conn)
                 Dim reasearch9 As System.Data.OleDb.OleDbDataReader

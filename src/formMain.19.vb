@@ -254,7 +254,7 @@ Partial Public Class formMain
         sqlstr = "select id,title,varvalue,txt from var where varname=? and kind >=1500 and kind<1600"
         cmd = New OleDb.OleDbCommand(sqlstr, conn)
         ' Stored constant names begin with "$", so the user types the name without it.
-        cmd.Parameters.AddWithValue("@varname", "$" + txtAddConstLogo.Text.Trim)
+        cmd.Parameters.AddWithValue("@varname", "$" + txtAddConstLogo.Text.Trim.ToLower)
         dr = cmd.ExecuteReader
         If dr.Read Then
             txtAddConstname.Text = dr("title")
@@ -273,7 +273,7 @@ Partial Public Class formMain
         Dim oledbcmd As OleDb.OleDbCommand
         Dim constName, constLogo, constValue, constUsed As String
         constName = txtAddConstname.Text.Trim
-        constLogo = "$" + txtAddConstLogo.Text.Trim
+        constLogo = "$" + txtAddConstLogo.Text.Trim.ToLower
         constValue = txtAddConstValue.Text.Trim
         constUsed = txtAddConstUsed.Text
         Call OpenConn()
