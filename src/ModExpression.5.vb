@@ -918,8 +918,6 @@ Partial Module ModExpression
                                     count = i
                                 End If
                             Next r
-                            arg1 = CStr(temp).Trim
-                            arg1 = arg1.split(" ")
                             ' When every value occurs once the highest count is 1 and the
                             ' result is the no-mode message. Examples: [1, 2, 2, 3] gives "2";
                             ' [1, 1, 2, 2] gives "1 2"; [5, 5] gives "5".
