@@ -9,7 +9,7 @@ Module ModOrder
         value = Replace(value, " ", ",")
         value = Replace(value, ";", ",")
         Dim ori As String = value
-        value = GetResult(value) '取原始数据向量
+        value = GetData(value) '取原始数据向量
         Dim jd As Byte = 8
         If Not IsArray(value) Then
             MsgBox("不能进行预测分析，原因是你要预测的数据(" & ori & ")不是数据向量！请检查你输入的数据是否有误！")
@@ -35,7 +35,7 @@ Module ModOrder
                 '原始数据与时间处理
                 n = 0
                 If tt <> "" Then
-                    xb = GetResult(tt)
+                    xb = GetData(Replace(tt, ";", ","))
                     If IsArray(xb) Then
                         ' The time list must have exactly the same shape as the data.
                         If w <> UBound(xb, 1) OrElse h <> UBound(xb, 2) Then
@@ -540,6 +540,17 @@ Module ModOrder
             End If
         End If
     End Function
+    ' The data as typed: GetResult rounds to Round (精度), which sets only the results' decimals.
+    Private Function GetData(ByVal value As String)
+        Dim keep As Byte = Round
+        Round = 15
+        Try
+            Return GetResult(value)
+        Finally
+            Round = keep
+        End Try
+    End Function
+
     ' A coefficient for the equation text: a Decimal's text never takes the E notation that
     ' GetResult can't read. NaN and infinity stay as they are.
     Private Function Num(ByVal value As Double) As Object
@@ -576,7 +587,7 @@ Module ModOrder
         Next j
         curve_ = curve_.Trim().Replace(" ", ",")
         curve_ &= "}"
-        curveValue = GetResult(curve_)
+        curveValue = GetData(curve_)
         For j = 0 To n - 1
             ' Width of the widest integer part, so the columns line up at Round+length+3
             ' characters.
@@ -586,12 +597,10 @@ Module ModOrder
             sum1 += vx(j) '求原数据的均值
             wucha = vx(j) - curveValue(j, 0) '求一次偏差
             sum2 += wucha '对偏差求和
-            ' The curve values are rounded here, before the variance loop, so the residual spread
-            ' below is taken from the rounded values.
-            curveValue(j, 0) = Math.Round(curveValue(j, 0), Round)
+            ' Only the listed values are rounded: the spreads below are taken from the exact ones.
             wucha = Math.Round(wucha, Round)
-            yuan &= CStr(vx(j)).PadRight(Round + length + 3, " ")
-            qian &= CStr(curveValue(j, 0)).PadRight(Round + length + 3, " ")
+            yuan &= (CStr(vx(j)) & " ").PadRight(Round + length + 3, " ")
+            qian &= CStr(Math.Round(curveValue(j, 0), Round)).PadRight(Round + length + 3, " ")
             cha &= CStr(wucha).PadRight(Round + length + 3, " ")
         Next j
         avg_yuan = sum1 / n
@@ -606,8 +615,8 @@ Module ModOrder
         ' example, a residual spread of 2 against a data spread of 10 gives C = 0.2, grade one.
         ' The limits 0.35, 0.5 and 0.65 split grades one to four.
         rnd2 = (sum2 / sum1) ^ 0.5
-        rnd2 = Math.Round(rnd2, Round)
         rnd1 = rnd2
+        rnd2 = Math.Round(rnd2, Round)
         If rnd1 <= 0.35 Then
             rnd2 = "验差比值：" & CStr(rnd2).PadRight(25, " ") & "精度等级：一级"
         ElseIf rnd1 <= 0.5 Then
@@ -698,7 +707,7 @@ Module ModOrder
     Public Sub diff(ByVal value As String)
         value = Replace(value, " ", ",")
         value = Replace(value, ";", ",")
-        Dim x As Object = GetResult(value) '转换原始数据为数组
+        Dim x As Object = GetData(value) '转换原始数据为数组
         Dim flag As Boolean
         Dim i, j, m, n, length As Integer
         Dim index As Integer = 0
@@ -739,7 +748,11 @@ Module ModOrder
                 ReDim temp(2)
                 ' Round - 2, at least 0, is passed to Math.Round as a digit count.
                 length += Round 'Round计算精度
-                buf = "实际数据：" & CStr(z(0)).PadRight(length, " ")
+                buf = "实际数据："
+                For i = 0 To index - 1
+                    buf &= (CStr(z(i)) & " ").PadRight(length, " ")
+                Next
+                result &= vbCrLf & buf
                 If flag Then '判断是不是满足求比率的情况
                     total(0) = 0
                     For i = 1 To index - 1
@@ -752,7 +765,6 @@ Module ModOrder
                     mean(0) = total(0) / (index - 1)
                     total(0) = 0
                     For i = 1 To index - 1
-                        buf += CStr(z(i)).PadRight(length, " ")
                         total(0) = total(0) + (roi(0, i) - mean(0)) ^ 2
                     Next
                     mean(0) = Math.Sqrt(total(0) / (index - 1))
@@ -761,7 +773,7 @@ Module ModOrder
                     For i = 0 To index - 1
                         temp(0) += (roi(0, i).ToString() & " ").PadRight(length, " ") ' 整理显示结果
                     Next
-                    result &= vbCrLf & buf & vbCrLf & temp(0)
+                    result &= vbCrLf & temp(0)
                 End If
                 ' total(0) is cleared because the ratio pass used it; total(1) and total(2) are
                 ' still zero from ReDim.

@@ -1,4 +1,4 @@
-' Forecasts, curve fits, differences and equations through dodata (issue 5).
+' Forecasts, curve fits, differences and equations through dodata (issues 5 and 10).
 Public Class ForecastTests
     Private Shared Function Log(ByVal form As formMain, ByVal line As String) As String
         Dim before As Integer = form.Rtxtresult.Text.Length
@@ -39,10 +39,26 @@ Public Class ForecastTests
         Assert.Contains("相关系数：0.9402", text)
         Assert.DoesNotContain("预测结果", text)
         Assert.Contains("相关系数：0.9402", Log(form, "gm->t,v"))
+        Assert.Contains("拟合曲线：2.20787879+0.94242424*t", Log(form, "line->1;2;4;7;11,3.2;4.1;5.9;8.8;12.6"))
         Assert.Contains("预测结果：3.8296  4.0024  4.1752", Log(form, "line->v"))
         Enter(form, "y=2001,2002,2003,2004,2005")
         Enter(form, "k=3,5,4,7,9")
         Assert.Contains("相关系数：", Log(form, "cube->y,k"))
+        Answer(DialogResult.No, Sub() form.Close())
+    End Sub
+
+    <Fact>
+    Public Sub RoundingSetsOnlyTheResults()
+        Dim form = OpenForm()
+        form.cmbRound.SelectedIndex = 0
+        Dim text = Log(form, "line->2.87;3.28;3.337;3.39;3.679")
+        Assert.Contains("预测方程：2.7928+0.1728*t", text)
+        Assert.Contains("原始数据：2.87 3.28 3.337 3.39 3.679", text)
+        Assert.Contains("曲线数据：3   3   3   3   4", text)
+        Assert.Contains("精度等级：一级", text)
+        Assert.Contains("验差比值：0                        精度等级：二级", Log(form, "line->20;24;22;27;26;31"))
+        form.cmbRound.SelectedIndex = 2
+        Assert.Contains("预测结果：3.83  4  4.18", Log(form, "line->2.87;3.28;3.337;3.39;3.679"))
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
@@ -62,8 +78,13 @@ Public Class ForecastTests
         Dim text = Log(form, "diff->1,4,9,16,25")
         Assert.Contains("实际数据：1     4     9     16    25", text)
         Assert.Contains("二阶差分：0     0     2     2     2", text)
+        text = Log(form, "diff->0;1;4;9;16")
+        Assert.Contains("实际数据：0     1     4     9     16", text)
+        Assert.DoesNotContain("一阶比率", text)
         form.cmbRound.SelectedIndex = 0
-        Assert.Contains("一阶差分：2 ", Log(form, "diff->1,4,9,16,25"))
+        text = Log(form, "diff->2.5;3.1;4.0;5.2;6.7;8.5")
+        Assert.Contains("实际数据：2.5 3.1 4 5.2 6.7 8.5", text)
+        Assert.Contains("一阶差分：0 0.6 0.9 1.2 1.5 1.8", text)
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
