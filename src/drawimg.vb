@@ -585,12 +585,11 @@ Public Class drawimg
                         drawtxt("函数式" & funstr, 20, 20, Color.Gray)
                         drawtxt("单调递减", 20, 40, Color.Gray)
                         If c = 0 Then
-                            drawtxt("图像关于点(0,0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(0," & a / 2 & "∏)对称", 20, 60, Color.Gray)
                         Else
-                            drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
+                            drawtxt("图像关于点(" & -c / b & "," & a / 2 & "∏)对称", 20, 60, Color.Gray)
                         End If
-                        drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
-                        drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
+                        drawtxt("值域(0," & a & "∏)", 20, 80, Color.Gray)
                     End If
                 End If
             Case "双曲正弦函数"
@@ -623,8 +622,8 @@ Public Class drawimg
                         Else
                             drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
-                        drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
-                        drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
+                        drawtxt("当x<" & -c / b & "时,y<0", 20, 80, Color.Gray)
+                        drawtxt("当x>" & -c / b & "时,y>0", 20, 100, Color.Gray)
                     End If
                 End If
             Case "双曲余弦函数"
@@ -693,8 +692,8 @@ Public Class drawimg
                         Else
                             drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
-                        drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
-                        drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
+                        drawtxt("当x<" & -c / b & "时,y<0", 20, 80, Color.Gray)
+                        drawtxt("当x>" & -c / b & "时,y>0", 20, 100, Color.Gray)
                     End If
                 End If
             Case "反双曲正弦函数"
@@ -727,8 +726,8 @@ Public Class drawimg
                         Else
                             drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
-                        drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
-                        drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
+                        drawtxt("当x<" & -c / b & "时,y<0", 20, 80, Color.Gray)
+                        drawtxt("当x>" & -c / b & "时,y>0", 20, 100, Color.Gray)
                     End If
                 End If
             Case "反双曲余弦函数"
@@ -789,8 +788,8 @@ Public Class drawimg
                         Else
                             drawtxt("图像关于点(" & -c / b & ",0)对称", 20, 60, Color.Gray)
                         End If
-                        drawtxt("当x<" & -Math.Abs(c) & "时,y<0", 20, 80, Color.Gray)
-                        drawtxt("当x>" & -Math.Abs(c) & "时,y>0", 20, 100, Color.Gray)
+                        drawtxt("当x<" & -c / b & "时,y<0", 20, 80, Color.Gray)
+                        drawtxt("当x>" & -c / b & "时,y>0", 20, 100, Color.Gray)
                     End If
                 End If
             Case "正态分布"
@@ -810,7 +809,7 @@ Public Class drawimg
                     Next
                     ' This text is shown only beside the curve at the end. For example, b = 1
                     ' turns "(sqr(2∏)1)" into "sqr(2∏)", and a = 0 turns "(x-0)" into "x".
-                    funstr = "f(x)=e^(-(x-" & a & ")^2/(2*b)^2)/(sqr(2∏)" & b & ")"
+                    funstr = "f(x)=e^(-(x-" & a & ")^2/" & 2 * b * b & ")/(sqr(2∏)" & b & ")"
                     funstr = funstr.Replace("(x-0)", "x")
                     funstr = funstr.Replace("(sqr(2∏)1)", "sqr(2∏)")
                 End If
@@ -828,7 +827,7 @@ Public Class drawimg
                         yb = y - (Math.Exp(-((Math.Log(i) - a) ^ 2) / (2 * b ^ 2)) / (Math.Sqrt(2 * Math.PI) * b * i)) * py * 10
                         drawline(xa, ya, xb, yb, color)
                     Next
-                    funstr = "f(x)=e^(-(ln(x)-" & a & ")^2/(2*b)^2)/(sqr(2∏)" & b & "x)"
+                    funstr = "f(x)=e^(-(ln(x)-" & a & ")^2/" & 2 * b * b & ")/(sqr(2∏)" & b & "x)"
                     funstr = funstr.Replace("(x-0)", "x")
                     funstr = funstr.Replace("(sqr(2∏)1)", "sqr(2∏)")
                 End If
@@ -948,8 +947,8 @@ Public Class drawimg
                             drawtxt("顶点：A1(" & -a & ",0),A2(" & a & ",0),B1(0," & -b & "),B2(0," & b & ")", 20, 40, Color.Gray)
                             drawtxt("A1", x - a * px, y + 3, Color.Gray)
                             drawtxt("A2", x + a * px, y + 3, Color.Gray)
-                            drawtxt("B1", x, y - b * py, Color.Gray)
-                            drawtxt("B2", x, y + b * py, Color.Gray)
+                            drawtxt("B1", x, y + b * py, Color.Gray)
+                            drawtxt("B2", x, y - b * py, Color.Gray)
                             cp = Math.Sqrt(a ^ 2 - b ^ 2)
                             drawtxt("焦点：F1(" & -cp & ",0),F2(" & cp & ",0)", 20, 60, Color.Gray)
                             drawtxt("F1", x - cp * px, y + 3, Color.Gray)
@@ -962,14 +961,14 @@ Public Class drawimg
                             funstr = ""
                         Else
                             drawtxt("顶点：A1(0," & -b & "),A2(0," & b & "),B1(" & -a & ",0),B2(" & a & ",0)", 20, 40, Color.Gray)
-                            drawtxt("A1", x - a * px, y + 3, Color.Gray)
-                            drawtxt("A2", x + a * px, y + 3, Color.Gray)
-                            drawtxt("B1", x, y - b * py - 3, Color.Gray)
-                            drawtxt("B2", x, y + b * py - 3, Color.Gray)
+                            drawtxt("A1", x, y + b * py, Color.Gray)
+                            drawtxt("A2", x, y - b * py, Color.Gray)
+                            drawtxt("B1", x - a * px, y + 3, Color.Gray)
+                            drawtxt("B2", x + a * px, y + 3, Color.Gray)
                             cp = Math.Sqrt(b ^ 2 - a ^ 2)
                             drawtxt("焦点：F1(0," & -cp & "),F2(0," & cp & ")", 20, 60, Color.Gray)
-                            drawtxt("F1", x, y - cp * px, Color.Gray)
-                            drawtxt("F2", x, y + cp * px - 5, Color.Gray)
+                            drawtxt("F1", x, y + cp * py, Color.Gray)
+                            drawtxt("F2", x, y - cp * py, Color.Gray)
                             drawtxt("焦距：|F1F2|=" & 2 * cp, 20, 80, Color.Gray)
                             drawtxt("离心率：e=" & cp / b, 20, 100, Color.Gray)
                             drawtxt("准线：y=±" & b ^ 2 / cp, 20, 120, Color.Gray)
@@ -1106,8 +1105,8 @@ Public Class drawimg
                             drawtxt("A2", x, y - kx * py, Color.Gray)
                             ct = Math.Sqrt(b ^ 2 + a ^ 2)
                             drawtxt("焦点：F1(0," & -ct & "),F2(0," & ct & ")", 20, 60, Color.Gray)
-                            drawtxt("F1", x, y - ct * px, Color.Gray)
-                            drawtxt("F2", x, y + ct * px - 5, Color.Gray)
+                            drawtxt("F1", x, y + ct * py, Color.Gray)
+                            drawtxt("F2", x, y - ct * py, Color.Gray)
                             drawtxt("焦距：|F1F2|=" & 2 * ct, 20, 80, Color.Gray)
                             drawtxt("离心率：e=" & ct / a, 20, 100, Color.Gray)
                             drawtxt("准线：y=±" & a ^ 2 / ct, 20, 120, Color.Gray)

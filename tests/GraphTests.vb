@@ -1,6 +1,6 @@
 Imports System.Drawing
 
-' The graph panel: function graphs, conics and fitted curves, checked by what reaches Pic (issue 6).
+' The graph panel: function graphs, conics and fitted curves, checked by what reaches Pic (issues 6 and 11).
 Public Class GraphTests
     ' What Pic shows now.
     Private Shared Function Picture(ByVal form As formMain) As Bitmap
@@ -29,26 +29,39 @@ Public Class GraphTests
         Return New Rectangle(p.X - r, p.Y - r, 2 * r + 1, 2 * r + 1)
     End Function
 
-    ' The property text in row n (drawn at y = 20n) of a shot reads text: the same text drawn the
-    ' way the panel draws it on a cleared Pic gives the same pixels.
+    ' The property text in row n (drawn at y = 20n) of a shot reads text.
     Private Shared Function Says(ByVal form As formMain, ByVal shot As Bitmap, ByVal row As Integer, ByVal text As String) As Boolean
+        Return Shows(form, shot, text, New PointF(20, 20 * row))
+    End Function
+
+    ' A shot holds text drawn at p the way the panel draws it: each pixel that the same text
+    ' drawn on a cleared Pic changes is the same in the shot.
+    Private Shared Function Shows(ByVal form As formMain, ByVal shot As Bitmap, ByVal text As String, ByVal p As PointF, Optional ByVal colour As KnownColor = KnownColor.Gray) As Boolean
         form.Pic.Refresh()
         Application.DoEvents()
+        Dim blank = Picture(form)
         Dim font As New Font("Times New Roman", 8, FontStyle.Regular)
         Dim width As Integer
         Using g = form.Pic.CreateGraphics()
-            g.DrawString(text, font, New SolidBrush(Color.Gray), 20, 20 * row)
+            g.DrawString(text, font, New SolidBrush(Color.FromKnownColor(colour)), p)
             width = CInt(g.MeasureString(text, font).Width) + 4
         End Using
         Dim expected = Picture(form)
         form.Pic.Refresh()
         Application.DoEvents()
-        For i = 20 To Math.Min(20 + width, shot.Width - 1)
-            For j = 20 * row To 20 * row + 13
-                If shot.GetPixel(i, j) <> expected.GetPixel(i, j) Then Return False
+        For i = CInt(p.X) To Math.Min(CInt(p.X) + width, shot.Width - 1)
+            For j = CInt(p.Y) To Math.Min(CInt(p.Y) + 13, shot.Height - 1)
+                If expected.GetPixel(i, j) <> blank.GetPixel(i, j) AndAlso shot.GetPixel(i, j) <> expected.GetPixel(i, j) Then Return False
             Next
         Next
         Return True
+    End Function
+
+    ' Where the panel puts a label for the point (x, y) at the default scale, as drawimg reckons it.
+    Private Shared Function Label(ByVal form As formMain, ByVal x As Single, ByVal y As Single) As PointF
+        Dim half As Single = form.Pic.Height / 2
+        Dim unit As Single = half * 101 / 1000
+        Return New PointF(CSng(form.Pic.Width / 2) + x * unit, half - y * unit)
     End Function
 
     Private Shared Function Graph(ByVal form As formMain, ByVal kind As String, ByVal a As String, ByVal b As String, ByVal c As String) As Bitmap
@@ -95,6 +108,14 @@ Public Class GraphTests
         Assert.Equal("-3", form.TxtXS.Text)
         Assert.Equal("-1", form.TxtXE.Text)
         Assert.True(Count(Picture(form), Color.Blue) > 40)
+        form.Cmbfuncimgkind.SelectedItem = "反正切函数"
+        form.TxtC.Text = "3" : form.TxtB.Text = "0.5"
+        Assert.Equal("-9", form.TxtXS.Text)
+        Assert.Equal("-3", form.TxtXE.Text)
+        form.Cmbfuncimgkind.SelectedItem = "反双曲余弦函数"
+        form.TxtC.Text = "2" : form.TxtB.Text = "1"
+        Assert.Equal("-2", form.TxtXS.Text)
+        Assert.Equal("2", form.TxtXE.Text)
         form.Close()
     End Sub
 
@@ -105,10 +126,22 @@ Public Class GraphTests
         Assert.True(Says(form, Graph(form, "指数函数", "0.5", "", ""), 2, "单调递减"))
         Assert.True(Says(form, Graph(form, "反正切函数", "1", "1", "2"), 3, "图像关于点(-2,0)对称"))
         Assert.True(Says(form, Graph(form, "双曲余弦函数", "1", "1", "2"), 4, "图像关于直线x=-2对称"))
+        Dim shot = Graph(form, "双曲正弦函数", "1", "2", "-2")
+        Assert.True(Says(form, shot, 4, "当x<1时,y<0"))
+        Assert.True(Says(form, shot, 5, "当x>1时,y>0"))
+        shot = Graph(form, "反余切函数", "1", "1", "2")
+        Assert.True(Says(form, shot, 3, "图像关于点(-2,0.5∏)对称"))
+        Assert.True(Says(form, shot, 4, "值域(0,1∏)"))
         Assert.True(Says(form, Graph(form, "反正弦函数", "1", "1", "0"), 3, "值域(-0.5∏,0.5∏)"))
         Assert.True(Says(form, Graph(form, "反余弦函数", "1", "1", "0"), 3, "值域(0,1∏)"))
         Assert.True(Says(form, Graph(form, "一次函数", "1", "0.5", ""), 1, "直线方程f(x)=x+0.5"))
         Assert.True(Says(form, Graph(form, "二次函数", "1", "0", "0"), 1, "二次方程f(x)=x^2"))
+        ' The equation goes where the curve ends: here off the top and past the right edge.
+        form.btnclearimg.PerformClick()
+        form.Cmbfuncimgkind.SelectedItem = "正态分布"
+        form.TxtA.Text = "20" : form.TxtB.Text = "0.2" : form.TxtXE.Text = "20"
+        form.BtnDraw.PerformClick()
+        Assert.True(Shows(form, Picture(form), "f(x)=e^(-(x-20)^2/0.08)/(sqr(2∏)0.2)", New PointF(form.Pic.Width - 90, 30), KnownColor.Blue))
         form.Close()
     End Sub
 
@@ -141,10 +174,17 @@ Public Class GraphTests
         shot = Picture(form)
         Assert.True(Count(shot, Color.Blue) > 40)
         Assert.True(Says(form, shot, 1, "椭圆方程：x^2/16+y^2/9=1"))
+        Assert.True(Shows(form, shot, "B1", Label(form, 0, -3)))
+        ' The offset of 10 moves the origin 50 pixels right.
+        Dim moved As New SizeF(50, 0)
         form.TxtXmv.Text = "10"
         form.TxtellA.Text = "3" : form.TxtellB.Text = "4"
         form.Btnell.PerformClick()
-        Assert.True(Says(form, Picture(form), 2, "顶点：A1(0,-4),A2(0,4),B1(-3,0),B2(3,0)"))
+        shot = Picture(form)
+        Assert.True(Says(form, shot, 2, "顶点：A1(0,-4),A2(0,4),B1(-3,0),B2(3,0)"))
+        Assert.True(Shows(form, shot, "A1", Label(form, 0, -4) + moved))
+        Assert.True(Shows(form, shot, "B2", Label(form, 3, 0) + moved + New SizeF(0, 3)))
+        Assert.True(Shows(form, shot, "F1", Label(form, 0, -CSng(Math.Sqrt(7))) + moved))
         form.Tabana.SelectedTab = form.Tabhyp
         form.TxtXS.Text = "-5" : form.TxtXE.Text = "5"
         form.TxthypA.Text = "3" : form.TxtHypB.Text = "4" : form.RhypX.Checked = False
@@ -152,6 +192,7 @@ Public Class GraphTests
         shot = Picture(form)
         Assert.True(Count(shot, Color.Blue) > 40)
         Assert.True(Says(form, shot, 5, "离心率：e=" & CSng(5) / CSng(3)))
+        Assert.True(Shows(form, shot, "F1", Label(form, 0, -5) + moved))
         form.Pic.Refresh()
         form.Tabana.SelectedTab = form.Tabpar
         form.TxtParP.Text = "2"
