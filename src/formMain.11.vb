@@ -138,6 +138,7 @@ Partial Public Class formMain
             cmd.ExecuteNonQuery()
             CloseConn()
             cmd = Nothing
+            Var.Remove(value)
             result &= vbCrLf & "删除变量　" & value & "　成功！！！"
             showvar()
         Else
@@ -161,8 +162,7 @@ Partial Public Class formMain
             Dim i As Integer
             itemc = variable.Split(" "c)
             For i = 0 To UBound(itemc)
-                ' Only names present in Var get a tree node, so a name missing from variable is
-                ' not shown even if Var still holds it.
+                ' Only names present in Var get a tree node.
                 If Var.ContainsKey(itemc(i)) Then
                     itemv = Var.Item(itemc(i))
                     itemv = MatrixToString(itemv)
@@ -189,6 +189,7 @@ Partial Public Class formMain
     '清除历史计算次数
     Private Sub clearvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clearvar.Click
         done.Clear()
+        donum = 0
         count.Text = 0
     End Sub
 

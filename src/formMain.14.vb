@@ -451,8 +451,6 @@ Partial Public Class formMain
             If func(0, i) = funcname & "(" Then
                 showStatus("提示信息>>>函数名" & funcname & "已存在,不可使用，请选其它的名称")
                 btnFuncEdit.Enabled = True
-                BtnFuncMod.Enabled = True
-                BtnFuncDel.Enabled = True
                 btnAddFunc.Enabled = False
                 Return
             ElseIf func(0, i) Like funcname & "*" Then
@@ -522,7 +520,7 @@ Partial Public Class formMain
         cmd.Parameters.AddWithValue("?", title)
         reader = cmd.ExecuteReader
         ' A chosen category supplies its own kind. Otherwise a new category row titled with the
-        ' constant name takes the next kind in 1500 to 1599.
+        ' typed category takes the next kind in 1500 to 1599.
         If reader.Read Then
             kind = reader("kind")
             reader.Close()
@@ -538,7 +536,7 @@ Partial Public Class formMain
             reader.Close()
             sql = "insert into treeviewmenu (title,kind) values (?," & kind & ")"
             cmd = New OleDbCommand(sql, conn)
-            cmd.Parameters.AddWithValue("?", varname)
+            cmd.Parameters.AddWithValue("?", title)
             cmd.ExecuteNonQuery()
         End If
         sql = "insert into var (title,varname,varvalue,kind,txt) values (?,?,?," & kind & ",?)"
@@ -585,8 +583,6 @@ Partial Public Class formMain
             If SysVar.ContainsKey("$" & constname) Then
                 showStatus("提示信息>>>常量名" & constname & "已存在,不可使用，请选其它的名称")
                 btnConstEdit.Enabled = True
-                btnConstMod.Enabled = True
-                btnConstDel.Enabled = True
                 btnAddConst.Enabled = False
                 Exit For
             Else

@@ -277,7 +277,7 @@ Partial Public Class formMain
         constValue = txtAddConstValue.Text.Trim
         constUsed = txtAddConstUsed.Text
         Call OpenConn()
-        ' Val turns an empty or non-numeric label into 0.
+        ' LblConstId holds the row that 编辑 loaded; 修改 is offered only while it does.
         Sqlstr = "update var set title=?,varname=?,varvalue=?,txt=?  where id=" + CStr(Val(LblConstId.Text))
         oledbcmd = New OleDb.OleDbCommand(Sqlstr, conn)
         ' OleDb matches ? placeholders by position, not name, so these calls must stay in the
@@ -360,6 +360,17 @@ Partial Public Class formMain
         Call CloseConn()
         cmd = Nothing
         dr = Nothing
+    End Sub
+
+    ' 修改 and 删除 act on the row that 编辑 loaded, so they are offered only while one is loaded.
+    Private Sub LblFuncId_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblFuncId.TextChanged
+        BtnFuncMod.Enabled = LblFuncId.Text <> ""
+        BtnFuncDel.Enabled = LblFuncId.Text <> ""
+    End Sub
+
+    Private Sub LblConstId_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblConstId.TextChanged
+        btnConstMod.Enabled = LblConstId.Text <> ""
+        btnConstDel.Enabled = LblConstId.Text <> ""
     End Sub
 
     Private Sub BtnFuncClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFuncClear.Click

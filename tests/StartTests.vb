@@ -1,6 +1,6 @@
 Imports System.IO
 
-' The program starts, loads its database and answers typed input (issue 3).
+' The program starts, loads its database and answers typed input (issues 3 and 12).
 Public Class StartTests
     <Fact>
     Public Sub StartFillsTheMenuConstantsAndTrial()
@@ -40,6 +40,7 @@ Public Class StartTests
         Enter(form, "b=1")
         Enter(form, "del->b")
         Assert.Contains("删除变量　b　成功", form.Rtxtresult.Text)
+        Assert.StartsWith("警告！遇到未付值的变量", Answer(DialogResult.OK, Sub() Enter(form, "b+1")))
         Enter(form, "del->zz")
         Assert.Contains("删除变量　zz　失败！！！原因：此变量不存在", form.Rtxtresult.Text)
         Answer(DialogResult.No, Sub() form.Close())

@@ -1,4 +1,4 @@
-' User formulas, constants, history and the other tool bar screens (issue 7).
+' User formulas, constants, history and the other tool bar screens (issues 7 and 12).
 Public Class ToolTests
     Private Shared Function AddFormula(ByVal form As formMain, ByVal kind As String, ByVal name As String, ByVal symbol As String, ByVal parms As String, ByVal express As String) As String
         Tool(form, "添加公式")
@@ -30,6 +30,7 @@ Public Class ToolTests
         Tool(form, "添加公式")
         form.TxtAddFuncLogo.Text = "hyp"
         Assert.False(form.btnAddFunc.Enabled)
+        Assert.False(form.BtnFuncMod.Enabled Or form.BtnFuncDel.Enabled)
         form.btnFuncEdit.PerformClick()
         Assert.Equal("sqr($a^2+$b^2)", form.TxtAddFuncExpress.Text)
         form.TxtAddFuncExpress.Text = "$a+$b"
@@ -41,6 +42,7 @@ Public Class ToolTests
         form.btnFuncEdit.PerformClick()
         Assert.Equal("删除成功!" & vbLf, Answer(DialogResult.OK, Sub() form.BtnFuncDel.PerformClick()))
         Assert.Equal({"面积"}, Titles(form.Tv1.Nodes(4).Nodes(0).Nodes).Concat(Titles(form.Tv1.Nodes(4).Nodes(1).Nodes)))
+        Assert.False(form.BtnFuncMod.Enabled Or form.BtnFuncDel.Enabled)
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
@@ -58,6 +60,7 @@ Public Class ToolTests
         Assert.Contains("常量标识:$g", form.Rtxtresult.Text)
         Tool(form, "添加常量")
         form.txtAddConstLogo.Text = "G"
+        Assert.False(form.btnConstMod.Enabled Or form.btnConstDel.Enabled)
         form.btnConstEdit.PerformClick()
         Assert.Equal("6.67", form.txtAddConstValue.Text)
         form.txtAddConstValue.Text = "7"
@@ -69,6 +72,14 @@ Public Class ToolTests
         form.btnConstEdit.PerformClick()
         Answer(DialogResult.OK, Sub() form.btnConstDel.PerformClick())
         Assert.DoesNotContain("引力常数", Titles(form.Tv1.Nodes(5).Nodes(0).Nodes))
+        Tool(form, "添加常量")
+        form.CmbAddConstKind.Text = "物理常量"
+        form.txtAddConstname.Text = "重力加速度"
+        form.txtAddConstLogo.Text = "gr"
+        form.txtAddConstValue.Text = "9.8"
+        Answer(DialogResult.No, Sub() form.btnAddConst.PerformClick())
+        Assert.Equal("物理常量", form.Tv1.Nodes(5).Nodes(1).Text)
+        Assert.Equal({"重力加速度"}, Titles(form.Tv1.Nodes(5).Nodes(1).Nodes))
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
@@ -116,6 +127,9 @@ Public Class ToolTests
         Assert.Equal("2+2", form.txtInbut.Text)
         Assert.Equal("2/2", form.count.Text)
         form.clearvar.PerformClick()
+        Assert.Equal("0", form.count.Text)
+        form.fore.PerformClick()
+        form.back.PerformClick()
         Assert.Equal("0", form.count.Text)
         form.txtInbut.Text = ""
         Answer(DialogResult.OK, Sub() Tool(form, "清空所有变量"))
