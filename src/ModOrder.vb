@@ -172,14 +172,8 @@ Module ModOrder
                         ' separator would mix with the entry separator.
                         sj = "(" & n & "," & rnd1 & "," & lxj2 & ";" & rnd1 & "," & lxj2 & "," & zl3 & ";" & lxj2 & "," & zl3 & "," & zl4 & ")[-1]*"  '创造矩阵
                         sj &= "(" & zx & ";" & zxlxj & ";" & zxlxj2 & ")"
-                        ' jd is a Byte and briefly holds the global Round so the solve runs at 8
-                        ' places; Round must fit 0 to 255, and jd goes back to 8 because the
-                        ' coefficient rounding below uses it.
-                        jd = Round
-                        Round = 8
-                        yuce = GetResult(sj) '计算矩阵
-                        Round = jd
-                        jd = 8
+                        ' The solve runs at 8 places, whatever 精度 is.
+                        yuce = GetData(sj, 8) '计算矩阵
                         a = yuce(0, 0)
                         b = yuce(1, 0)
                         c = yuce(2, 0)
@@ -225,11 +219,7 @@ Module ModOrder
                         Next i
                         sj = "(" & n & "," & xlj & "," & xlj2 & "," & xlj3 & ";" & xlj & "," & xlj2 & "," & xlj3 & "," & xlj4 & ";" & xlj2 & "," & xlj3 & "," & xlj4 & "," & xlj5 & ";" & xlj3 & "," & xlj4 & "," & xlj5 & "," & xlj6 & ")[-1]*"
                         sj &= "(" & x_ & ";" & xxl & ";" & xl2x & ";" & xl3x & ")" '创建矩阵
-                        jd = Round
-                        Round = 8
-                        yuce = GetResult(sj)
-                        Round = jd
-                        jd = 8
+                        yuce = GetData(sj, 8)
                         a = yuce(0, 0) '取值
                         b = yuce(1, 0)
                         c = yuce(2, 0)
@@ -540,10 +530,11 @@ Module ModOrder
             End If
         End If
     End Function
-    ' The data as typed: GetResult rounds to Round (精度), which sets only the results' decimals.
-    Private Function GetData(ByVal value As String)
+    ' GetResult at the given places (by default the data as typed): GetResult rounds to Round
+    ' (精度), which sets only the results' decimals.
+    Private Function GetData(ByVal value As String, Optional ByVal places As Byte = 15)
         Dim keep As Byte = Round
-        Round = 15
+        Round = places
         Try
             Return GetResult(value)
         Finally

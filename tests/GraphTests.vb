@@ -82,8 +82,7 @@ Public Class GraphTests
 
     ' Axis units to pixels: the origin is the centre, each unit 101/1000 of half the height.
     Private Shared Function At(ByVal form As formMain, ByVal x As Double, ByVal y As Double) As Point
-        Dim unit = form.Pic.Height / 2 * 101 / 1000
-        Return New Point(CInt(form.Pic.Width / 2 + x * unit), CInt(form.Pic.Height / 2 - y * unit))
+        Return Point.Round(Label(form, x, y))
     End Function
 
     <Fact>
