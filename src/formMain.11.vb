@@ -268,12 +268,11 @@ Partial Public Class formMain
                     txt1 = CType(dr("result"), String)
                     ' If the session text already begins with today's stored text, the full text
                     ' replaces today's row. Otherwise it is appended to today's row.
+                    sql = "update  result set result =? where id=" & dr("id")
                     If result.StartsWith(txt1) Then
                         txt2 = result
-                        sql = "update  result set result =? where id=" & dr("id")
                     Else
                         txt2 = txt1 & result
-                        sql = "update  result set result =? where id=" & dr("id")
                     End If
                 Else
                     txt2 = result
