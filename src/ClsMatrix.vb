@@ -545,7 +545,10 @@ Public Class ClsMatrix
                         End If
                     Else
                         ro2 = Val(Sp(1).substring(1)) - 1
+                        If ro1 < 0 Then ro1 = 0
                         If ro2 < 0 Then ro2 = 0
+                        If ro1 > R Then ro1 = R
+                        If ro2 > C Then ro2 = C
                         ' A column reference as the second part, e.g. "r2:c3", returns the single
                         ' element at that position. The result is a value, not a matrix.
                         Return value(ro1, ro2)
@@ -597,7 +600,10 @@ Public Class ClsMatrix
                         End If
                     Else
                         ro2 = Val(Sp(1).substring(1)) - 1
+                        If ro1 < 0 Then ro1 = 0
                         If ro2 < 0 Then ro2 = 0
+                        If ro1 > C Then ro1 = C
+                        If ro2 > R Then ro2 = R
                         ' Here the first number is the column, so "c3:r2" reads row 2, column 3.
                         Return value(ro2, ro1)
                     End If

@@ -206,7 +206,8 @@ Partial Module ModExpression
         For i = 0 To tmp
             SubVars = Split(Vars(i), ",")
             If UBound(SubVars) > TmpCols Then
-                ReDim Preserve TempArray(tmp, UBound(SubVars))
+                TmpCols = UBound(SubVars)
+                ReDim Preserve TempArray(tmp, TmpCols)
             End If
             For j = 0 To UBound(SubVars)
                 ' Each element can itself be an expression, so it is worked out before it is

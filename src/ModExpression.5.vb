@@ -944,7 +944,9 @@ Partial Module ModExpression
                     End If
                     arg1 = GetResult(temp(2))
                     arg2 = GetResult(temp(3))
-                    stepSize = Math.Abs(arg2 - arg1) / (2 * halfSteps)
+                    ' With a above b the step is negative, so the sum runs from a down to b and
+                    ' the integral takes its sign.
+                    stepSize = (arg2 - arg1) / (2 * halfSteps)
                     ' The endpoints are sampled a hundredth of a step inside [a, b] rather
                     ' than at a and b, so the integrand is never evaluated exactly at either
                     ' limit. As a result the answer is approximate even for low-degree
@@ -954,7 +956,7 @@ Partial Module ModExpression
                     ' variable name, so the name must not also appear inside other tokens of
                     ' the expression.
                     result = temp(1).replace(temp(0), IntegrationControl)
-                    integral = Val(GetResult(result))
+                    integral = GetResult(result)
                     If Not IsNumeric(integral) Then
                         MsgBox("表达式输入有误，请检查后重计算。。。")
                         Return "非法积分表达式"

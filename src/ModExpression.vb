@@ -146,6 +146,8 @@ Partial Module ModExpression
                         End If
                     End If
                 Next
+                ' No matching ")": the call could never be replaced.
+                If j = value.Length Then MsgBox("错误！括号不配对，缺少 )！") : Return 0
             End If
             If cont Then Exit For
         Next
@@ -194,6 +196,8 @@ Partial Module ModExpression
                             targ = "" : needdo = True
                         End If
                     Next
+                    ' No ")" after the function: the call could never be replaced.
+                    If k = value.Length Then MsgBox("错误！括号不配对，缺少 )！") : Return 0
                     Exit For
                 End If
             Next
@@ -249,7 +253,8 @@ Partial Module ModExpression
         Next
         If Out Then
             OutRes = SetValue(Res)
-            value = Replace(value, "[" & Res & "]", "[" & OutRes & "]")
+            ' Only the first copy: the scan resumes after it and reaches the others in turn.
+            value = Replace(value, "[" & Res & "]", "[" & OutRes & "]", 1, 1)
             Return (MinBracket(value, i + 6))
         Else
             Return (value)
@@ -343,6 +348,8 @@ Partial Module ModExpression
                     If value.Substring(j, 1) = "(" Then res = ""
 
                 Next
+                ' No ")" after this "(": the group could never be replaced.
+                If j = value.Length Then MsgBox("错误！括号不配对，缺少 )！") : Return 0
                 Exit For
             End If
         Next

@@ -56,6 +56,9 @@ Module ModOrder
                                 Next j
                             Next i
                         End If
+                    Else
+                        MsgBox("不能进行预测分析，原因是时间数据(" & tt & ")不是数据向量！请检查你输入的数据是否有误！")
+                        Return Nothing
                     End If
                 Else
                     For i = 0 To w
@@ -334,7 +337,7 @@ Module ModOrder
                         Else
                             zt = b & "/t"
                         End If
-                        zt = zt.Replace("+0/t)", "") '删去多余的
+                        zt = zt.Replace("+0/t", "") '删去多余的
                         zt = zt.Replace("+-", "-")
                         If flag Then
                             Return zt

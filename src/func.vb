@@ -104,12 +104,12 @@ Module ModFunc
         Arr_Sum = sum
     End Function
     ''' <summary>
-    ''' Adds the two dimension lengths less one, so a 2 by 3 array gives 2 + 3 - 1 = 4.
+    ''' Multiplies the two dimension lengths, so a 2 by 3 array gives 6.
     ''' </summary>
     Public Function Arr_Num(ByVal value) As Integer
         Dim s As Integer, s2 As Integer
         s = UBound(value) + 1
         s2 = UBound(value, 2) + 1
-        Arr_Num = s + s2 - 1
+        Arr_Num = s * s2
     End Function
 End Module

@@ -24,7 +24,8 @@ Public Class EngineTests
               "m[r1*2]", "2,4;3,4", "m[r2:r1*2]", "1,2;5,8", "m[c1-1]", "0,2;2,4", "m[c2:c1+1]", "1,4;3,8",
               "m[d:r1]", "3,4", "m[d:c2]", "1;3", "m[e:r1,c2:9]", "1,9;3,4", "m[e:r2,c1:sqr(4)]", "1,2;2,4",
               "m[a:r1:9]", "1,2;9,9;3,4", "m[a:c1:7]", "1,7,2;3,7,4", "m&m", "1,2,3,4,1,2,3,4",
-              "(1,2;3,4)[-1]", "-2,1;1.5,-0.5", "(m+m)", "2,4;6,8", "2*(1,2)", "2,4")
+              "(1,2;3,4)[-1]", "-2,1;1.5,-0.5", "(m+m)", "2,4;6,8", "2*(1,2)", "2,4",
+              "m[r3:c1]", "3", "m[c3:r1]", "2", "m[t]+m[t]", "2,6;4,8")
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
@@ -57,8 +58,18 @@ Public Class EngineTests
     <Fact>
     Public Sub IntegralsAndUserFormulasNest()
         Dim form = OpenForm(True, Formula)
-        Check(form, "int(x;x^2;0;2)", "2.6667", "int(x;x^2;0;2)+int(x;x;0;2)", "4.6667",
+        Check(form, "int(x;x^2;0;2)", "2.6667", "int(x;x^2;0;2)+int(x;x;0;2)", "4.6667", "int(x;x^2;2;0)", "-2.6667",
               "loc(3,4)", "5", "loc(3,4)+loc(6,8)", "15", "loc(-3,4)", "5", "sin(30)+loc(3,4)", "5.5")
+        Assert.EndsWith("表达式输入有误，请检查后重计算。。。" & vbLf, Answer(DialogResult.OK, Sub() Enter(form, "int(x;zz;0;1)")))
+        Answer(DialogResult.No, Sub() form.Close())
+    End Sub
+
+    <Fact>
+    Public Sub UnclosedBracketsAreRefused()
+        Dim form = OpenForm()
+        For Each line In {"2)+(3", "2)+sin(3", "2)+int(x;x;0;1"}
+            Assert.Equal("错误！括号不配对，缺少 )！" & vbLf, Answer(DialogResult.OK, Sub() Enter(form, line)))
+        Next
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 

@@ -44,6 +44,7 @@ Public Class ForecastTests
         Enter(form, "y=2001,2002,2003,2004,2005")
         Enter(form, "k=3,5,4,7,9")
         Assert.Contains("相关系数：", Log(form, "cube->y,k"))
+        Assert.Contains("不是数据向量", Answer(DialogResult.OK, Sub() Enter(form, "line->5,1;2;3")))
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 
