@@ -47,7 +47,7 @@ Public Class drawimg
 
         ' From here x and y hold the pixel position of the moved origin, and vy is subtracted
         ' because screen y grows downward. The fields keep this shifted value after draw returns;
-        ' drawtxt takes its bounds from 2*x and 2*y, drawline from the picture's size.
+        ' drawline and drawtxt take their bounds from the picture's size.
         x = x + vx
         y = y - vy
         Select Case kind
@@ -1275,6 +1275,7 @@ Public Class drawimg
         If (x1 > 0) And (x1 < frm.Pic.Width) And (x2 > 0) And (x2 < frm.Pic.Width) And (y1 > 0) And (y1 < frm.Pic.Height) And (y2 > 0) And (y2 < frm.Pic.Height) Then '失能自动溢出处理
             g.DrawLine(myPen, x1, y1, x2, y2)
         End If
+        myPen.Dispose()
     End Sub
     ''' <summary>
     ''' Keeps labels inside the picture. An x more than 80 pixels from the right edge is pulled back
@@ -1283,16 +1284,16 @@ Public Class drawimg
     ''' under Option Strict Off.
     ''' </summary>
     Sub drawtxt(ByVal s As String, ByVal xx As Single, ByVal yy As Single, ByVal cr As Color)
-        If xx > 2 * x - 80 Then
-            xx = 2 * x - 90
+        If xx > frm.Pic.Width - 80 Then
+            xx = frm.Pic.Width - 90
         End If
 
         If yy < 0 Then
             yy = 30
         End If
 
-        If yy > 2 * y - 30 Then
-            yy = 2 * y - 30
+        If yy > frm.Pic.Height - 30 Then
+            yy = frm.Pic.Height - 30
         End If
         Dim myBrush As New SolidBrush(cr)
         g.DrawString(s, New Font("Times New Roman", 8, FontStyle.Regular), myBrush, xx, yy)

@@ -108,7 +108,8 @@ Partial Public Class formMain
         'mystr存放切分后的表达式，expstr为代入自变量后的表达式，varstr为自变量名称
         Dim mystr, expstr, varstr
         'y1new、y2new为函数值，换算后存放绘图坐标
-        Dim y1new As Single, y2new As Single
+        ' Object, so an error text from GetResult reaches the IsNumeric check.
+        Dim y1new, y2new
         Dim x1new As Single, x2new As Single, dx As Single, dy As Single
 
         '检查函数表达式参数是否已经传到过来
@@ -253,7 +254,7 @@ Partial Public Class formMain
                         End If
                     Next x1
                     '加标识
-                    mydraw.drawtxt(TxtA.Text.ToLower.Replace("$", ""), x1new, y1new, SelectColor.Color)
+                    If IsNumeric(y1new) Then mydraw.drawtxt(TxtA.Text.ToLower.Replace("$", ""), x1new, y1new, SelectColor.Color)
                     '恢复状态栏的状态信息
                     showStatus("状态信息>>>图像描绘完成!!!")
 

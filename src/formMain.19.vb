@@ -227,18 +227,21 @@ Partial Public Class formMain
     '函数意义：保存曲线图像
     '**************************************************************************
     Private Sub BtnSaveImg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSaveImg.Click
+        Dim g As Graphics       ' 图像句柄
+        ' Bitmap size follows the picture box.
+        Dim bmp As Bitmap = New Bitmap(Pic.Width, Pic.Height) ' 图像的长宽同窗口的长宽
+        g = Graphics.FromImage(bmp)
+        ' The curves are drawn straight onto the screen, so the picture is taken from there
+        ' before the dialog covers it.
+        g.CopyFromScreen(Pic.PointToScreen(Point.Empty), Point.Empty, Pic.Size)
         ' Refuses to overwrite an existing file rather than asking.
         If SFDimg.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         If System.IO.File.Exists(SFDimg.FileName) Then
             MsgBox("此文件已存在！请另选别的名字！")
             Exit Sub
         End If
-        Dim g As Graphics       ' 图像句柄
-        ' Bitmap size follows the picture box.
-        Dim bmp As Bitmap = New Bitmap(Pic.Width, Pic.Height) ' 图像的长宽同窗口的长宽
-        g = Graphics.FromImage(bmp)
-        Pic.Image = bmp
         bmp.Save(SFDimg.FileName)
+        g.Dispose()
         g = Nothing
         bmp = Nothing
     End Sub

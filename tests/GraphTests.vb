@@ -141,6 +141,10 @@ Public Class GraphTests
         form.TxtA.Text = "20" : form.TxtB.Text = "0.2" : form.TxtXE.Text = "20"
         form.BtnDraw.PerformClick()
         Assert.True(Shows(form, Picture(form), "f(x)=e^(-(x-20)^2/0.08)/(sqr(2∏)0.2)", New PointF(form.Pic.Width - 90, 30), KnownColor.Blue))
+        ' The same edge whatever the offset.
+        form.TxtXmv.Text = "-10"
+        form.BtnDraw.PerformClick()
+        Assert.True(Shows(form, Picture(form), "f(x)=e^(-(x-20)^2/0.08)/(sqr(2∏)0.2)", New PointF(form.Pic.Width - 90, 30), KnownColor.Blue))
         form.Close()
     End Sub
 
@@ -155,6 +159,28 @@ Public Class GraphTests
         Dim centre As New Point(form.Pic.Width \ 2, form.Pic.Height \ 2)
         Assert.True(Count(shot, Color.Blue, Near(centre + New Size(50, 0))) > 0)
         Assert.Equal(0, Count(shot, Color.Blue, Near(centre)))
+        ' Defined at the middle of the range only: the other points are left out.
+        form.TxtA.Text = "f($x)=leg($x,0)"
+        Assert.Null(Answer(DialogResult.OK, Sub() form.BtnDraw.PerformClick()))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SavedImageHoldsTheCurve()
+        Dim form = OpenPanel()
+        Dim shot = Graph(form, "正弦函数", "1", "1", "0")
+        Dim file = IO.Path.Combine(Folder, "curve.png")
+        Dim timer As New Timer() With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim name = GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form.SFDimg)
+                                   If Not name.Visible Then Return
+                                   timer.Stop()
+                                   name.Text = file
+                                   GetType(FileDialog).GetField("openSaveButton", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form.SFDimg).PerformClick()
+                               End Sub
+        timer.Start()
+        Run(form, "BtnSaveImg_Click", form.BtnSaveImg, EventArgs.Empty)
+        Assert.Equal(Count(shot, Color.Blue), Count(New Bitmap(file), Color.Blue))
         form.Close()
     End Sub
 
