@@ -540,7 +540,8 @@ Partial Public Class formMain
                     ' A row longer than the first one widens the array. Shorter rows leave their
                     ' missing cells at 0.
                     If UBound(ary2) > tl Then
-                        ReDim Preserve fr(icode, UBound(ary2)) '根据第一个行数与矩阵的列数重新定义
+                        tl = UBound(ary2)
+                        ReDim Preserve fr(icode, tl) '根据第一个行数与矩阵的列数重新定义
                     End If
                     For i = 0 To UBound(ary2) '第一层存储列
                         fr(j, i) = Val(ary2(i))

@@ -43,7 +43,8 @@ Partial Public Class formMain
                     ' widens every row. "1,2;3,4,5" ends as {1,2,0;3,4,5}, and shorter rows keep
                     ' zeros.
                     If UBound(a) > n Then
-                        ReDim Preserve tempmatrix(m, UBound(a))
+                        n = UBound(a)
+                        ReDim Preserve tempmatrix(m, n)
                     End If
                     For j = 0 To UBound(a)
                         ' Val turns a non-numeric cell into 0 rather than failing.
@@ -97,7 +98,7 @@ Partial Public Class formMain
         Dim cmd As OleDbCommand
         Dim i, j As Integer
         Dim dr As OleDbDataReader
-        sql = "select id from var where varname=?"
+        sql = "select id from var where varname=? and kind=6"
         cmd = New OleDbCommand(sql, conn)
         cmd.Parameters.Add(New OleDbParameter("@varname", varname))
         dr = cmd.ExecuteReader
@@ -132,7 +133,7 @@ Partial Public Class formMain
             OpenConn()
             Dim strsql As String
             Dim cmd As OleDbCommand
-            strsql = "DELETE FROM var where varname=?"
+            strsql = "DELETE FROM var where varname=? and kind=6"
             cmd = New OleDbCommand(strsql, conn)
             cmd.Parameters.Add(New OleDbParameter("@varname", value))
             cmd.ExecuteNonQuery()
@@ -205,6 +206,7 @@ Partial Public Class formMain
         result &= vbCrLf & "成功删除了所有数据!!!"
         showresult()
         Tv1.Nodes(6).Nodes.Clear()
+        CmbDeop.Items.Clear()
         OpenConn()
         Dim strsql As String
         Dim cmd As OleDbCommand
@@ -262,9 +264,8 @@ Partial Public Class formMain
             dr = cmd.ExecuteReader
             Dim txt1, txt2 As String
             If dr.Read() Then
-                ' The same-day test compares the first ten characters of the formatted dates, so
-                ' it depends on the current date format.
-                If CType(dr("addtime"), String).Substring(0, 10) = CType(Now(), String).Substring(0, 10) Then
+                ' The same-day test compares the dates alone.
+                If CType(dr("addtime"), Date).Date = Today Then
                     txt1 = CType(dr("result"), String)
                     ' If the session text already begins with today's stored text, the full text
                     ' replaces today's row. Otherwise it is appended to today's row.
@@ -366,8 +367,8 @@ Partial Public Class formMain
         Else
             showStatus("状态信息>>>正在输入信息...." & str)
         End If
-        ' Setting Text below raises TextChanged again. This test stops the repeat once no pattern
-        ' is left, and each pass only shortens the text.
+        ' Setting Text below raises TextChanged again, and that pass goes on with the tidied text.
+        ' This test stops the repeat once no pattern is left, and each pass only shortens the text.
         If str Like "* ,*" OrElse str Like "* ;*" OrElse str Like "*  *" OrElse str Like "*, *" OrElse str Like "*; *" OrElse str Like "*= *" OrElse str Like "*=;*" OrElse str Like "*=,*" OrElse str Like "* =*" OrElse str Like "*,=*" OrElse str Like "*;=*" OrElse str Like "*+ *" OrElse str Like "*- *" OrElse str Like "*/ *" OrElse str Like "* ~*" OrElse str Like "*& *" OrElse str Like "* +*" OrElse str Like "* /*" OrElse str Like "* ^*" OrElse str Like "* &*" Then
             str = str.Replace(" ,", ",")
             str = str.Replace(" ;", ";")
@@ -394,6 +395,8 @@ Partial Public Class formMain
             ' Places the caret at the end after the text is replaced.
             txtInbut.AppendText("")
             txtInbut.Focus()
+            ' The pass raised by setting Text has handled the tidied text.
+            Return
         End If
         Select Case model
             Case 0
@@ -438,10 +441,9 @@ Partial Public Class formMain
                     count.Text = done.Count & "/" & done.Count
                     donum = done.Count
                     Dim strArr
-                    strArr = str.Split(vbCrLf)
+                    strArr = Split(str, vbCrLf)
                     result &= vbCrLf & ">>>　" & txtInbut.Text.Trim.Replace(vbCrLf, " ： ")
-                    ' i is a Byte, so a script of more than 256 lines overflows the counter.
-                    Dim i As Byte
+                    Dim i As Integer
                     For i = 0 To UBound(strArr)
                         dodata(strArr(i))
                     Next

@@ -60,7 +60,8 @@ Partial Public Class formMain
         If num4 < num5 Then showStatus("错误提示>>>　缺少" & num5 - num4 & "个指令开始符 [") : Return False
         If num6 > ii Then showStatus("错误提示>>>　缺少条件结束符 }") : Return False
         If num6 < ii Then showStatus("错误提示>>>　缺少条件开始符 {") : Return False
-        If num6 = ii Then
+        ' Inside a condition "|" separates its parts; elsewhere bars come in pairs.
+        If num6 > 0 Then
         Else
             If num1 Mod 2 <> 0 Then showStatus("错误提示>>> 缺少符号 |　") : Return False
         End If

@@ -28,8 +28,8 @@ Partial Public Class formMain
             ' In mode 1 a value containing "->" is always appended to the end, whatever the caret
             ' position.
             If value Like "*->*" Then
+                slen = s.Length
                 txtInbut.Text += value
-                slen = txtInbut.Text.Length
             Else
                 If s Like "*()*" Then
                     slen = s.IndexOf("()") + 1
@@ -343,8 +343,21 @@ Partial Public Class formMain
         Dim [cstr] As String = Len(funcname)
         Dim kind As Integer '类型编号
         Dim funcbuild As String '自定义函数名表示法
-        '通过公式类型获得起始编号
         OpenConn()
+        '检查是否已存在
+        sql = "select top 1 id from treeviewmenu where title = ? or funcname=?"
+        cmd = New OleDbCommand(sql, conn)
+        cmd.Parameters.AddWithValue("?", formulaname)
+        cmd.Parameters.AddWithValue("?", funcname)
+        reader = cmd.ExecuteReader()
+        If reader.Read Then '已存在
+            MsgBox("你添加的公式已存在!")
+            reader.Close()
+            CloseConn()
+            Return
+        End If
+        reader.Close()
+        '通过公式类型获得起始编号
         sql = "select top 1 kind,doname from treeviewmenu where title = ?"
         cmd = New OleDbCommand(sql, conn)
         cmd.Parameters.AddWithValue("?", title)
@@ -388,19 +401,6 @@ Partial Public Class formMain
             ' letter "b" gives "b06@(".
             funcbuild = letter & kind.ToString.Substring(4, 2) & "@("
         End If
-        '检查是否已存在
-        sql = "select top 1 id from treeviewmenu where title = ? or funcname=?"
-        cmd = New OleDbCommand(sql, conn)
-        cmd.Parameters.AddWithValue("?", formulaname)
-        cmd.Parameters.AddWithValue("?", funcname)
-        reader = cmd.ExecuteReader()
-        If reader.Read Then '已存在
-            MsgBox("你添加的公式已存在!")
-            reader.Close()
-            CloseConn()
-            Return
-        End If
-        reader.Close()
         '添加
         sql = "insert into treeviewmenu (title,funcname,showname,forename,doname,func,funcparm,lenname,kind,txt)"
         sql = sql & " values (?,?,?,?,?,?,?," & [cstr] & "," & kind & ",?)"

@@ -143,9 +143,9 @@ Partial Public Class formMain
                 End If
             Case "关于帮助"
                 Dim fhelp As String
-                fhelp = "安装使用说明.htm"
-                ' The relative name resolves against the current working directory. The file opens
-                ' in the program associated with .htm files.
+                ' The page lies beside the program. The file opens in the program associated with
+                ' .htm files.
+                fhelp = System.IO.Path.Combine(Application.StartupPath, "安装使用说明.htm")
                 System.Diagnostics.Process.Start(fhelp)
             Case "返回显示结果"
                 ' The result text is refreshed before the panels change, whereas the other screens

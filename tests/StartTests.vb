@@ -22,6 +22,8 @@ Public Class StartTests
         form.txtInbut.Text = "1 2" & vbCrLf & "3 4" & vbCrLf & vbCrLf
         Assert.Contains("1,2;3,4　=　", form.Rtxtresult.Text)
         Assert.Equal("", form.txtInbut.Text)
+        Enter(form, "2 +2")
+        Assert.Equal("3/3", form.count.Text)
         Answer(DialogResult.No, Sub() form.Close())
     End Sub
 

@@ -23,6 +23,9 @@ Public Class ToolTests
         Assert.Contains("几何", Titles(form.Tv1.Nodes(4).Nodes))
         Assert.Equal({"面积"}, Titles(form.Tv1.Nodes(4).Nodes(1).Nodes))
         Assert.Equal("11", Calc(form, "hyp(3,4)+area(2,3)"))
+        Assert.Equal("你添加的公式已存在!" & vbLf, AddFormula(form, "新类", "斜边", "hyp2", "$a,$b", "$a+$b"))
+        Run(form, "showmenu")
+        Assert.DoesNotContain("新类", Titles(form.Tv1.Nodes(4).Nodes))
         Tool(form, "查看自定义公式")
         Assert.Contains("公式名称:斜边", form.Rtxtresult.Text)
         Assert.Contains("公式名称:面积", form.Rtxtresult.Text)
@@ -136,6 +139,10 @@ Public Class ToolTests
         Assert.Equal(0, form.Tv1.Nodes(6).Nodes.Count)
         Assert.Equal("系统中已无变量！！！" & vbLf, Answer(DialogResult.OK, Sub() Tool(form, "清空所有变量")))
         form.BtnBat.PerformClick()
+        form.txtInbut.Text = "b=3" & vbCrLf
+        form.Tv1.SelectedNode = form.Tv1.Nodes(3).Nodes(0).Nodes(0)
+        Run(form.Tv1, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(form.txtInbut.Text.IndexOf("f(") + 2, form.txtInbut.SelectionStart)
         form.txtInbut.Text = "b=3" & vbCrLf & "b*2" & vbCrLf & vbCrLf
         Assert.Contains("b*2　=　6", form.Rtxtresult.Text)
         form.btnSig.PerformClick()
