@@ -169,9 +169,9 @@ Public Class ClsMatrix
     ''' element. Any failure shows a message and returns 0.
     ''' </summary>
     Public Function MMul(ByVal value1 As Object, ByVal value2 As Object) As Object
-        Dim i, j, q, w, e, k, l, ua As Integer
+        Dim j, q, w, e, k As Integer
         Dim M As Object
-        Dim MVal As Object
+        Dim cell As Object
         If IsNumeric(value1) And IsNumeric(value2) Then
             M = Val(value1) * Val(value2)
         ElseIf IsNumeric(value1) And IsArray(value2) Then
@@ -200,11 +200,11 @@ Public Class ClsMatrix
                 ' Example: a 2×3 times a 3×4 gives a 2×4 result.
                 For e = 0 To Row1
                     For k = 0 To Column2
-                        MVal = 0
+                        cell = 0
                         For j = 0 To Column1
-                            MVal = MVal + value1(e, j) * value2(j, k)
+                            cell = cell + value1(e, j) * value2(j, k)
                         Next
-                        M(e, k) = MVal
+                        M(e, k) = cell
                     Next
                 Next
             ElseIf Column1 = Column2 And Row1 = Row2 Then
@@ -381,7 +381,7 @@ Public Class ClsMatrix
     ''' Flattens the array row by row and refills it with col columns; col = 0 gives a single row.
     ''' Elements pass through text and back through Val.
     ''' </summary>
-    Public Function links(ByVal value As Object, ByVal col As Byte) As Object
+    Public Function Reshape(ByVal value As Object, ByVal col As Byte) As Object
         If IsNumeric(value) = True Then Return value
         Dim k, i, j, kuan, gao As Integer
         Dim sr, str As String
@@ -436,9 +436,9 @@ Public Class ClsMatrix
     ''' Joins both operands, numbers or arrays, into one row matrix. Example: 2 and {{1,2},{3,4}}
     ''' give {{2,1,2,3,4}}.
     ''' </summary>
-    Public Function link(ByVal value1 As Object, ByVal value2 As Object) As Object
+    Public Function Join(ByVal value1 As Object, ByVal value2 As Object) As Object
         Dim i, j, k, kuan As Integer
-        Dim sr, gao As Object
+        Dim sr, M As Object
         Dim re As Object
         If IsNumeric(value1) And IsNumeric(value2) Then
             sr = value1 & " " & value2
@@ -474,20 +474,20 @@ Public Class ClsMatrix
         End If
         re = Split(sr, " ")
         kuan = UBound(re, 1)
-        ReDim gao(0, kuan)
+        ReDim M(0, kuan)
         For k = 0 To kuan
-            gao(0, k) = Val(re(k))
+            M(0, k) = Val(re(k))
         Next
-        Return gao
+        Return M
     End Function
     ''' <summary>
     ''' Applies one text command to a copy of the matrix. The first letter picks the action: r row,
     ''' c column, d delete, e replace values, a insert. Row and column numbers in the command are
     ''' 1-based.
     ''' </summary>
-    Public Function Trade(ByVal value As Object, ByVal kind As String) As Object
+    Public Function EditByCommand(ByVal value As Object, ByVal kind As String) As Object
         If IsArray(value) = False Then Return value '不是矩阵,离开
-        Dim offsetchars As Char
+        Dim action As Char
         Dim R As Integer = UBound(value, 1)
         Dim C As Integer = UBound(value, 2)
         If R = 0 And C = 0 Then Return value '单个值的矩阵,不计算
@@ -505,8 +505,8 @@ Public Class ClsMatrix
             Next
         Next
         ' kind must not be empty, because Substring(0, 1) throws on an empty string.
-        offsetchars = kind.Substring(0, 1)
-        Select Case offsetchars
+        action = kind.Substring(0, 1)
+        Select Case action
             Case "r"
                 If kind Like "*:*" Then
                     Sp = kind.Split(":")

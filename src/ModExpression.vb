@@ -2,7 +2,6 @@ Imports System.Math
 
 Partial Module ModExpression
 
-    Const OpNum = 6
     Private TmpVar As Hashtable = New Hashtable
     ' GetResult calls under way: a nested one (int@(, user formulas) leaves TmpVar to the outer one.
     Private Depth As Integer
@@ -102,10 +101,10 @@ Partial Module ModExpression
         If value Like "*(*" Then value = SmallBracket(value)
 
         value = GetVal(value)
-        value = GetMatix(value)
+        value = GetMatrix(value)
         If value Like "*[^~%!]*" Then value = GetPower(value)
         value = GetMulDiv(value)
-        If value Like "*[+`-]*" Then value = GetAddMiu(value)
+        If value Like "*[+`-]*" Then value = GetAddSub(value)
         If value Like "*[,;]*" Then value = StringToMatrix(value)
         If value Like "*&*" Then value = GetLink(value)
         ' After all passes the string must be a single TmpVar key. Hashtable returns Nothing for a
@@ -116,7 +115,7 @@ Partial Module ModExpression
     Private Function Getint(ByVal value As String, ByVal start As Integer)
         Dim i As Integer, cont As Boolean = False, out As Boolean = False
         Dim funct As String, funct_value As Object, temp As Integer, targ As String
-        Dim rtn_str As String, rep As String, j As Integer, k As Integer
+        Dim rtn_str As String, rep As String, j As Integer
         ' The token is five characters long and must be followed by at least one more character.
         For i = start To value.Length - 6
             funct = value.Substring(i, 5)
@@ -265,7 +264,7 @@ Partial Module ModExpression
     Private Function GetVal(ByVal value As String) As String
         Dim i As Integer
         Dim format As String, tmp As Char, IsN As Boolean
-        Dim res As String, res2 As String
+        Dim res As String
         ' A leading minus gets a zero in front so it is read as subtraction, e.g. "-3+1" becomes
         ' "0-3+1".
         If value.StartsWith("-") Then value = "0" & value

@@ -1,6 +1,4 @@
 Imports System.Math
-Imports System.Array
-Imports System.Net.WebClient
 
 
 Module Moddata

@@ -6,7 +6,7 @@ Partial Module ModExpression
 
 
     '查找数组
-    Private Function GetMatix(ByVal value As String) As String
+    Private Function GetMatrix(ByVal value As String) As String
         ' Resolves the first | or [ found, rewrites that piece of the text as one stored key, and
         ' calls itself on the new text until neither sign is left. On an error it returns "0".
         Dim i, j As Integer
@@ -31,7 +31,7 @@ Partial Module ModExpression
                                 value = Replace(value, Var, Pri)
                                 ' Once the inner text has become one key, the rescan finds the
                                 ' |key| form.
-                                Return GetMatix(value)
+                                Return GetMatrix(value)
                             Else
                                 Var = Var & SingleC
                             End If
@@ -82,7 +82,7 @@ Partial Module ModExpression
                     Tail = TmpVar.Item(Tail)
                     If IsNumeric(Tail) Then
                         If Val(Tail) >= 0 Then
-                            Pri = Op.links(Pri, Tail)
+                            Pri = Op.Reshape(Pri, Tail)
                         Else
                             Pri = Op.MRe(Pri)
                         End If
@@ -91,14 +91,14 @@ Partial Module ModExpression
                     ElseIf Tail = "tri" Then
                         Pri = Op.MTri(Pri)
                     Else
-                        Pri = Op.Trade(Pri, Tail)
+                        Pri = Op.EditByCommand(Pri, Tail)
                     End If
             End Select
             Dim Value2 As String = SetValue(Pri)
             ' Replace changes every copy of the same text. Identical pieces name the same keys, so
             ' they get the same result.
             value = Replace(value, Var & Head, Value2)
-            Return GetMatix(value)
+            Return GetMatrix(value)
         End If
         Return value
     End Function

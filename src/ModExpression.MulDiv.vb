@@ -7,7 +7,7 @@ Partial Module ModExpression
         Dim k As Integer
         Dim MulDivValue As Object
         Dim Temp As Object
-        Dim l, m, n As Integer
+        Dim l, m As Integer
         Dim p1, p2 As Decimal
         Dim Min, Max As Object
         Dim MulDiv, TmpVar1, TmpVar2 As String

@@ -11,7 +11,7 @@ Partial Module ModExpression
         Dim i As Integer, j As Integer, RowNum As Integer, ColNum As Integer, count As Integer
         Dim r As Integer, s As Integer, halfSteps As Integer, total As Integer, pos As Integer, upperInt As Integer
         Dim result As Object, temp As Object, arg1 As Object, arg2 As Object, product As Object
-        Dim numer As Object, denom As Object, pick As Object, funcTable As Object
+        Dim numer As Object, denom As Object, pick As Object
         Dim thirdMoment As Object, squareSum As Object, squareSumK As Object
         Dim stepSize As Object, xValue As Object, integral As Object, IntegrationControl As Object
         Dim upper As Decimal
@@ -1035,7 +1035,6 @@ Partial Module ModExpression
             ' match a name; with no match, i ends one past the last column and the lookup
             ' below is out of range.
             Case Else
-                funcTable = newfunc
                 For i = 0 To UBound(newfunc, 2)
                     If flagstr = newfunc(0, i) Then Exit For
                 Next i

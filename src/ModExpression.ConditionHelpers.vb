@@ -1,6 +1,4 @@
 Imports System.Math
-Imports System.Array
-Imports System.Net.WebClient
 
 Partial Module ModExpression
 
@@ -9,7 +7,7 @@ Partial Module ModExpression
     ''' columns come from str(2) onward.
     ''' </summary>
     Private Function formatresult(ByVal i, ByRef str, ByRef cvalue)
-        Dim arr, v, s, ck
+        Dim arr, v, s
         Dim cnt As Integer, stnum As Integer, j As Integer
         Dim u As Integer = UBound(str)
         ' A zero or non-numeric count in str(1) falls back to i rows. stnum must be set here,
@@ -53,7 +51,6 @@ Partial Module ModExpression
         Dim code As String
         Dim c1 As Double
         Dim c2 As Double
-        Dim temp As Byte
         ' Two-character operators are tested first, otherwise ">=" would split on ">" and leave
         ' "=" in the right side.
         If con Like "*>=*" Then

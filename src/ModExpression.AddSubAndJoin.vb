@@ -1,19 +1,17 @@
-Imports System.timespan
-Imports System.data.oledb
 Imports System.Math
 Imports System.Collections
 
 
 Partial Module ModExpression
     '求连加函数,是返回一个值，严格地讲，值前面没有+号
-    Private Function GetAddMiu(ByVal value As String) As String
+    Private Function GetAddSub(ByVal value As String) As String
         '假定value是字符串（至少经过了初步处理 ）
-        Dim tmpstr As String '用于存放取得的中间表格
+        Dim RightName As String
         Dim NewName As String
 
         Dim ptr As Integer
-        Dim express As String
-        Dim DoMath As String
+        Dim LeftName As String
+        Dim Sign As String
         Dim result, Var1, Var2, TmpArray As Object
         Dim GetIt As Boolean = False
 
@@ -35,30 +33,30 @@ Partial Module ModExpression
         ' Only the first operator found is handled on each call, so a-b+c is worked out left to
         ' right.
         For ptr = 0 To value.Length - 1 Step 1
-            DoMath = value.Substring(ptr, 1)
-            Select Case DoMath
+            Sign = value.Substring(ptr, 1)
+            Select Case Sign
                 Case "+", "-", "`" '以加减运算为依据进行分割
                     ' Operands are the six-character names made by SetValue, so the six characters
                     ' before and after the operator are a whole name, or the 000000 placeholder on
                     ' the left.
-                    express = value.Substring(ptr - 6, 6)
-                    tmpstr = value.Substring(ptr + 1, 6)
+                    LeftName = value.Substring(ptr - 6, 6)
+                    RightName = value.Substring(ptr + 1, 6)
                     GetIt = True
                     Exit For
             End Select
         Next
         If GetIt Then
             '将字符串转换成真实的变量
-            If express <> "000000" Then
-                Var1 = TmpVar.Item(express)
+            If LeftName <> "000000" Then
+                Var1 = TmpVar.Item(LeftName)
             Else
                 Var1 = 0
             End If
 
-            Var2 = TmpVar.Item(tmpstr)
+            Var2 = TmpVar.Item(RightName)
 
 
-            Select Case DoMath
+            Select Case Sign
                 Case "+"
                     result = Op.Add(Var1, Var2)
                 Case "-"
@@ -138,8 +136,8 @@ Partial Module ModExpression
 
             NewName = SetValue(result)
             '将表达式变成矩阵
-            value = Replace(value, express & DoMath & tmpstr, NewName, 1, -1)
-            Return GetAddMiu(value)
+            value = Replace(value, LeftName & Sign & RightName, NewName, 1, -1)
+            Return GetAddSub(value)
         Else
             Return value '当表达式中不含加减运算时返回
         End If
@@ -150,19 +148,19 @@ Partial Module ModExpression
         '假定value是字符串（至少经过了初步处理 ）
 
         Dim ptr As Integer
-        Dim express As String
+        Dim LeftName As String
         Dim result, Var1, Var2 As Object
         Dim GetIt As Boolean = False
-        Dim DoMath As String
-        Dim tmpstr As String
+        Dim Sign As String
+        Dim RightName As String
         Dim NewName As String
 
         For ptr = 0 To value.Length - 1 Step 1
-            DoMath = value.Substring(ptr, 1)
-            Select Case DoMath
+            Sign = value.Substring(ptr, 1)
+            Select Case Sign
                 Case "&"
-                    express = value.Substring(ptr - 6, 6)
-                    tmpstr = value.Substring(ptr + 1, 6)
+                    LeftName = value.Substring(ptr - 6, 6)
+                    RightName = value.Substring(ptr + 1, 6)
                     GetIt = True
                     Exit For
             End Select
@@ -170,14 +168,14 @@ Partial Module ModExpression
         If GetIt Then
             '将字符串转换成真实的变量
 
-            Var1 = TmpVar.Item(express)
-            Var2 = TmpVar.Item(tmpstr)
+            Var1 = TmpVar.Item(LeftName)
+            Var2 = TmpVar.Item(RightName)
 
             ' The name of the joined result takes the place of the whole a&b text.
-            result = Op.link(Var1, Var2) '连接运算符
+            result = Op.Join(Var1, Var2) '连接运算符
             NewName = SetValue(result)
             '将表达式变成矩阵
-            value = Replace(value, express & DoMath & tmpstr, NewName, 1, -1)
+            value = Replace(value, LeftName & Sign & RightName, NewName, 1, -1)
             Return GetLink(value)
         Else
             Return value '当表达式中不含连接运算符时返回
