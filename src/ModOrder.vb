@@ -1,11 +1,11 @@
 Module ModOrder
     ''' <summary>
-    ''' Fits the model named by kind to value. Without flag it appends the equation, fit table,
-    ''' accuracy grade and, when no tt is given, forecasts to result; with flag it returns only the
+    ''' Fits the model named by kind to value. Without equationOnly it appends the equation, fit table,
+    ''' accuracy grade and, when no tt is given, forecasts to result; with equationOnly it returns only the
     ''' equation text. tt supplies matching time values; otherwise the times are 1, 2, 3 and so on,
     ''' in reading order.
     ''' </summary>
-    Public Function dope(ByVal kind As String, ByVal value As Object, Optional ByVal tt As String = "", Optional ByVal flag As Boolean = False)
+    Public Function Forecast(ByVal kind As String, ByVal value As Object, Optional ByVal tt As String = "", Optional ByVal equationOnly As Boolean = False)
         value = Replace(value, " ", ",")
         value = Replace(value, ";", ",")
         Dim ori As String = value
@@ -67,7 +67,7 @@ Module ModOrder
                             xl(n) = n + 1 '设置年份
                             lnx(n) = Math.Log(x(n)) '创建原始数据的对数数列
                             lx(n) = Math.Log(xl(n))
-                            ebxj(n) = 2.718281828459045 ^ (-n - 1) '此数列为exp(-xl(n)) 年份的负数之指数
+                            ebxj(n) = Math.E ^ (-n - 1) '此数列为exp(-xl(n)) 年份的负数之指数
                             n += 1
                         Next j
                     Next i
@@ -131,13 +131,13 @@ Module ModOrder
                         a = Num(Math.Round(a, jd))
                         c = Num(Math.Round(c, jd))
                         zt = c & "*$e^(" & -a & "*t)"
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
                         jdsj2 = xl
                     Case "line" '使用线性模型
-                        sj = ab(x, xl) 'sj(0)=a,sj(1)=b
+                        sj = LeastSquares(x, xl) 'sj(0)=a,sj(1)=b
                         a = Val(sj(0))
                         b = Val(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -152,7 +152,7 @@ Module ModOrder
                         zt = zt.Replace("-1*", "-")
                         zt = zt.Replace("+-", "-")
 
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
@@ -196,7 +196,7 @@ Module ModOrder
                         zt = zt.Replace("+1*", "+") '优化方程，删除多余的数值，如：+1*
                         zt = zt.Replace("-1*", "-")
                         zt = zt.Replace("+-", "-")
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
@@ -242,13 +242,13 @@ Module ModOrder
                         zt = zt.Replace("+1*", "+") '优化方程，删除多余的数值，如：+1*
                         zt = zt.Replace("-1*", "-")
                         zt = zt.Replace("+-", "-")
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
                         jdsj2 = xl
                     Case "log" '使用对数曲线
-                        sj = ab(x, lx)
+                        sj = LeastSquares(x, lx)
                         a = Val(sj(0))
                         b = Val(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -258,7 +258,7 @@ Module ModOrder
                         zt = zt.Replace("+1*", "+") '优化方程，删除多余的数值，如：+1*
                         zt = zt.Replace("-1*", "-")
                         zt = zt.Replace("+-", "-")
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
@@ -266,7 +266,7 @@ Module ModOrder
                     Case "exp" '使用指数曲线
                         ' Fits ln x = A + B*t, so x = e^A*(e^B)^t; a and b are those exponentials,
                         ' so both are positive. The data must be positive for lnx to be finite.
-                        sj = ab(lnx, xl)
+                        sj = LeastSquares(lnx, xl)
                         a = Math.Exp(sj(0))
                         b = Math.Exp(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -282,7 +282,7 @@ Module ModOrder
                                 If b > 0 Then zt = a & "*" & b & "^t" Else zt = a & "(" & b & ")^t"
                             End If
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = lnx
@@ -299,7 +299,7 @@ Module ModOrder
                                 n += 1
                             Next j
                         Next i
-                        sj = ab(lnx, ebxj_) 'sj(0)=a,sj(1)=b
+                        sj = LeastSquares(lnx, ebxj_) 'sj(0)=a,sj(1)=b
                         a = Math.Exp(sj(0))
                         b = Math.Exp(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -312,7 +312,7 @@ Module ModOrder
                         Else
                             If b > 0 Then zt = a & "*" & b & "^(1/t)" Else zt = a & "*(" & b & ")^(1/t)"
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = lnx
@@ -327,7 +327,7 @@ Module ModOrder
                                 n += 1
                             Next j
                         Next i
-                        sj = ab(x, ebxj_) 'sj(0)=a,sj(1)=b
+                        sj = LeastSquares(x, ebxj_) 'sj(0)=a,sj(1)=b
                         a = Val(sj(0))
                         b = Val(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -339,7 +339,7 @@ Module ModOrder
                         End If
                         zt = zt.Replace("+0/t", "") '删去多余的
                         zt = zt.Replace("+-", "-")
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = x
@@ -347,7 +347,7 @@ Module ModOrder
                     Case "power"
                         ' Fits ln x = ln a + b*ln t, so x = a*t^b; both data and times must be
                         ' positive.
-                        sj = ab(lnx, lx)
+                        sj = LeastSquares(lnx, lx)
                         a = Math.Exp(Val(sj(0))) '使用幂曲线，a
                         b = Val(sj(1)) '求得幂曲线，b
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -369,7 +369,7 @@ Module ModOrder
                                 zt = "t"
                             End If
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = lnx
@@ -377,7 +377,7 @@ Module ModOrder
                     Case "pexp"
                         ' Same fit as "exp", but reported as a*e^(b*t), with b kept as the raw
                         ' slope.
-                        sj = ab(lnx, xl)
+                        sj = LeastSquares(lnx, xl)
                         a = Math.Exp(Val(sj(0))) '使用指数曲线，a
                         b = Val(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -395,7 +395,7 @@ Module ModOrder
                                 zt = "$e^t"
                             End If
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = lnx
@@ -410,7 +410,7 @@ Module ModOrder
                             Next j
                         Next i
                         ' Fits ln x = ln a + b/t, reported as a*e^(b/t).
-                        sj = ab(lnx, ebxj_) '执行指数分配
+                        sj = LeastSquares(lnx, ebxj_) '执行指数分配
                         a = Math.Exp(Val(sj(0))) '使用指数曲线，a
                         b = Val(sj(1))
                         a = Num(Math.Round(a, jd)) '删除浮点误差
@@ -428,7 +428,7 @@ Module ModOrder
                                 zt = "$e^(1/t)"
                             End If
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = lnx
@@ -444,7 +444,7 @@ Module ModOrder
                         Next i
                         ' Fits 1/x = a + b*e^(-t); ebxj already holds e^(-t) for each time, and
                         ' every value must be non-zero.
-                        sj = ab(zxj, ebxj) '执行S曲线分配
+                        sj = LeastSquares(zxj, ebxj) '执行S曲线分配
                         a = Num(Math.Round(sj(0), jd)) '删除浮点误差
                         b = Num(Math.Round(sj(1), jd))
                         If b = 1 Then
@@ -474,7 +474,7 @@ Module ModOrder
                                 zt = "0"
                             End If
                         End If
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = zxj
@@ -490,13 +490,13 @@ Module ModOrder
                             Next j
                         Next i
                         ' Fits 1/x = a + b/t; a zero time or value gives an empty string.
-                        sj = ab(zxj, ebxj_) '执行指数分配
+                        sj = LeastSquares(zxj, ebxj_) '执行指数分配
                         a = Num(Math.Round(sj(0), jd)) '删除浮点误差
                         b = Num(Math.Round(sj(1), jd))
                         zt = "1/(" & a & "+" & b & "/t)"
                         zt = zt.Replace("(0+", "(")
                         zt = zt.Replace("+-", "-")
-                        If flag Then
+                        If equationOnly Then
                             Return zt
                         End If
                         jdsj = zxj
@@ -509,14 +509,14 @@ Module ModOrder
                 ' transformed pair it was fitted on, not the raw data.
                 If tt = "" Then
                     result = result & vbCrLf & "预测方程：" & zt.Replace("$", "")
-                    Call checkout(x, xl, zt, n)
+                    Call CheckFit(x, xl, zt, n)
                 Else
                     result = result & vbCrLf & "拟合曲线：" & zt.Replace("$", "")
-                    Call checkout(x, xl, zt, n)
-                    Call r(jdsj, jdsj2)
+                    Call CheckFit(x, xl, zt, n)
+                    Call Correlation(jdsj, jdsj2)
                 End If
 
-                If tt = "" And Not flag Then
+                If tt = "" And Not equationOnly Then
                     result &= vbCrLf & "预测结果："
                     ' Every lowercase t in zt becomes the variable $t, so a model string must hold
                     ' no other letter t (a function name such as sqrt would be broken); "ln(t)"
@@ -553,7 +553,7 @@ Module ModOrder
     End Function
 
     '误差处理模块
-    Private Sub checkout(ByVal vx As Object, ByVal vt As Object, ByVal curve As String, ByVal n As Integer)
+    Private Sub CheckFit(ByVal vx As Object, ByVal vt As Object, ByVal curve As String, ByVal n As Integer)
         ' Evaluates the curve at each time in vt, lists data, curve values and residuals in padded
         ' columns, and grades the fit by C = (spread of residuals)/(spread of data).
         Dim rnd1 As Object
@@ -627,7 +627,7 @@ Module ModOrder
     End Sub
 
     '进行回归所需的矩阵计算，求得A、B参数
-    Private Function ab(ByVal dx As Object, ByVal dt As Object)
+    Private Function LeastSquares(ByVal dx As Object, ByVal dt As Object)
         ' Ordinary least squares of dx on dt, returning (intercept, slope) rounded to 8 places. n
         ' comes from dx, so dt must be at least as long; if every dt is equal, the slope
         ' denominator is zero.
@@ -653,7 +653,7 @@ Module ModOrder
     ''' Pearson correlation of dx with dt, written to result with a verbal grade; the sums are held
     ''' as Decimal.
     ''' </summary>
-    Private Sub r(ByVal dx As Object, ByVal dt As Object)
+    Private Sub Correlation(ByVal dx As Object, ByVal dt As Object)
         Dim i As Integer
         Dim k As Decimal
         Dim n As Integer = UBound(dx, 1) + 1
@@ -702,7 +702,7 @@ Module ModOrder
         value = Replace(value, " ", ",")
         value = Replace(value, ";", ",")
         Dim x As Object = GetData(value) '转换原始数据为数组
-        Dim flag As Boolean
+        Dim ratiosPossible As Boolean
         Dim i, j, m, n, length As Integer
         Dim index As Integer = 0
         Dim temp() As String
@@ -716,7 +716,7 @@ Module ModOrder
             m = UBound(x, 1)
             n = UBound(x, 2) '数据个数
             Dim z((n + 1) * (m + 1))
-            flag = True
+            ratiosPossible = True
             For i = 0 To m
                 For j = 0 To n
                     z(index) = x(i, j)
@@ -726,7 +726,7 @@ Module ModOrder
                     ' A single zero disables the ratio row, because each ratio divides by the
                     ' previous value.
                     If z(index) = 0 Then
-                        flag = False
+                        ratiosPossible = False
                     End If
                     index += 1
                 Next j
@@ -747,7 +747,7 @@ Module ModOrder
                     buf &= (CStr(z(i)) & " ").PadRight(length, " ")
                 Next
                 result &= vbCrLf & buf
-                If flag Then '判断是不是满足求比率的情况
+                If ratiosPossible Then '判断是不是满足求比率的情况
                     total(0) = 0
                     For i = 1 To index - 1
                         roi(0, i) = z(i) / z(i - 1)

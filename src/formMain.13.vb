@@ -47,10 +47,10 @@ Partial Public Class formMain
             Else
                 v = Split(mo(1), ",")
                 If UBound(v) = 0 Then
-                    dope(mo(0), v(0))
+                    Forecast(mo(0), v(0))
                 Else
                     ' With two arguments the second one is passed first.
-                    dope(mo(0), v(1), v(0))
+                    Forecast(mo(0), v(1), v(0))
                 End If
             End If
         Else

@@ -22,7 +22,7 @@ Partial Public Class formMain
         For k = 0 To UBound(kkz)
             ' kz(0) is the text before "=" and kz(1) the data after it. Text with no "=" has no
             ' kz(1).
-            express = dope(kkz(k), kz(0), "", True)
+            express = Forecast(kkz(k), kz(0), "", True)
             ' Only results that are neither empty nor a plain number are listed as candidate
             ' curves.
             If express <> "" And Not IsNumeric(express) And Not express Like "*NaN*" Then
