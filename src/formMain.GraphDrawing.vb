@@ -1,10 +1,6 @@
 Partial Public Class formMain
     Inherits System.Windows.Forms.Form
 
-#Region " Windows 窗体设计器生成的代码 "
-
-#End Region
-
     '将输入的常数表达式的文本自动填入到其它两个文本中。
     Private Sub TxtC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtC.TextChanged
 
@@ -138,22 +134,21 @@ Partial Public Class formMain
 
         '定义绘图类
         Dim mydraw As New drawimg(Me)
-        Dim Fory As Single, forx As Single
+        Dim originX As Single, originY As Single
         '设置原点
-        Fory = Pic.Width / 2
-        ' Fory holds half the width and is the x origin. forx holds half the height and is the y
-        ' origin and the base of both scales below.
-        forx = Pic.Height / 2
+        originX = Pic.Width / 2
+        ' The half height is also the base of both scales below.
+        originY = Pic.Height / 2
         '将坐标起始点进行平移
         dx = Val(TxtXmv.Text) * 5
         dy = Val(TxtYmv.Text) * 5
         '重设绘图区间
         Dim X, Y As Single
-        ' These are pixels per unit, and both scales use forx, the half height. Example: NumX 0
+        ' These are pixels per unit, and both scales use originY, the half height. Example: NumX 0
         ' and a box 400 high give X = 101 * 200 / 500 = 40.4. NumY 0 gives Y = 101 * 200 / 300,
         ' about 67.3.
-        X = CType(beginX * forx / 500, Single)
-        Y = CType(beginY * forx / 300, Single)
+        X = CType(beginX * originY / 500, Single)
+        Y = CType(beginY * originY / 300, Single)
 
         ' Coefficients are checked in the order a, b, c, and the first failure stops before
         ' anything is drawn. An empty box leaves its coefficient as Nothing, and it is still
@@ -228,8 +223,8 @@ Partial Public Class formMain
                         x2 = x1 + 0.1
                         x2 = Math.Round(x2, 5)
                         '求出自变量的新值
-                        x1new = Fory + dx + x1 * X
-                        x2new = Fory + dx + x2 * X
+                        x1new = originX + dx + x1 * X
+                        x2new = originX + dx + x2 * X
 
                         '求出x1处的函数值
                         c = SetValue(x1)
@@ -246,10 +241,10 @@ Partial Public Class formMain
                         '验证表达式的是否为数值
                         If IsNumeric(y1new) And IsNumeric(y2new) Then
                             '将函数值换算为绘图坐标
-                            y1new = forx - dy - y1new * Y
+                            y1new = originY - dy - y1new * Y
                             ' Screen y grows downward, so the value is subtracted from the centre.
-                            ' Example: value 1 with Y 67.3 and forx 200 gives pixel 132.7.
-                            y2new = forx - dy - y2new * Y
+                            ' Example: value 1 with Y 67.3 and originY 200 gives pixel 132.7.
+                            y2new = originY - dy - y2new * Y
                             mydraw.drawline(x1new, y1new, x2new, y2new, SelectColor.Color)
                         End If
                     Next x1

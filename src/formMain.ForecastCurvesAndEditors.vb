@@ -55,15 +55,15 @@ Partial Public Class formMain
         Dim i As Integer
         ShowReg()
         For i = 0 To ClbDeop.Items.Count - 1
-            If ClbDeop.GetItemChecked(i) Then self(ClbDeop.Items(i), False)
+            If ClbDeop.GetItemChecked(i) Then DrawForecast(ClbDeop.Items(i), False)
         Next
     End Sub
 
     '****************************************************************************
-    '成员函数：self
+    '成员函数：DrawForecast
     '函数意义：进行所选函数的描绘
     '****************************************************************************
-    Private Sub self(ByVal curve As String, ByVal kind As Boolean)
+    Private Sub DrawForecast(ByVal curve As String, ByVal dataOnly As Boolean)
         ' curve为具体 的曲线描述
         Dim SB As New SolidBrush(Color.Red)
         Dim b, a As Single
@@ -144,7 +144,7 @@ Partial Public Class formMain
         ' TD still holds the value count here, so the curve runs from t = 1 to HowMany plus the
         ' count, past the data.
         howm = CDbl(howm) + TD
-        If kind Then
+        If dataOnly Then
             ' The loop stops one short because each segment needs the next value; the last value's
             ' label is drawn after it.
             For TD = 0 To UBound(bk) - 1
@@ -174,11 +174,11 @@ Partial Public Class formMain
             SB.Color = SelectColor.Color
             '把函数f（x）的定义域给放到k数组中，逐个逐个进行计算，然后经计算结果直接带入，得到其f（x）的x位置值，f(x),
             '实现曲线的描绘
-            Dim Max As Integer = CInt(expstr), min As Integer = CInt(howm)
+            Dim first As Integer = CInt(expstr), last As Integer = CInt(howm)
             ' Each step draws the segment from t to t + 1, so the last segment ends at howm + 1.
-            For TD = Max To min 'expstr From 1 to howm  
+            For TD = first To last 'expstr From 1 to howm  
                 sxd = TD + 1
-                ' Subtracting py puts t = 1 at the same x as data index 0 in the kind = True
+                ' Subtracting py puts t = 1 at the same x as data index 0 in the dataOnly
                 ' branch, so predicted point t matches original value t - 1.
                 Ptx = 50 + ((TD + Val(TxtXmv.Text)) * py - py) / a
                 Pty = 50 + ((sxd + Val(TxtXmv.Text)) * py - py) / a
@@ -209,7 +209,7 @@ Partial Public Class formMain
             End If
             ' Redraws the original data in red after each curve, so it stays on top. Each checked
             ' curve draws it again.
-            self(CmbDeop.Text, True)
+            DrawForecast(CmbDeop.Text, True)
         End If
         showStatus("状态信息>>>图像描绘完成!!!")
     End Sub
