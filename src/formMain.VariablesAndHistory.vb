@@ -96,7 +96,6 @@ Partial Public Class formMain
 
         Dim sql As String
         Dim cmd As OleDbCommand
-        Dim i, j As Integer
         Dim dr As OleDbDataReader
         sql = "select id from var where varname=? and kind=6"
         cmd = New OleDbCommand(sql, conn)
@@ -224,7 +223,7 @@ Partial Public Class formMain
         OpenConn()
         Dim sql As String
         Dim cmd As OleDbCommand
-        Dim i, j As Integer
+        Dim i As Integer
         Dim dr As OleDbDataReader
         sql = "select showname from treeviewmenu where len(showname)>0 and (title=? or funcname=?)"
         cmd = New OleDbCommand(sql, conn)

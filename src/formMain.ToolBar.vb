@@ -3,7 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Windows.Forms.Control
 Imports System.Math
-Imports IxraNia_ADProj1
 Partial Public Class formMain
     Inherits System.Windows.Forms.Form
     ''' <summary>
@@ -49,25 +48,25 @@ Partial Public Class formMain
                 Rtxtresult.Visible = True
                 Pnlinbut.Visible = True
                 Call OpenConn()
-                Dim sqlsearch9 As String
+                Dim sql As String
                 ' Kinds 140000 to 149999 count as user formulas. Newest entries are listed first.
-                sqlsearch9 = "select title,funcname,func,funcparm from treeviewmenu where kind>=140000 and kind<150000 order by addtime desc"
-                Dim comdsearch9 As System.Data.OleDb.OleDbCommand
-                comdsearch9 = New System.Data.OleDb.OleDbCommand(sqlsearch9, conn)
-                Dim reasearch9 As System.Data.OleDb.OleDbDataReader
-                reasearch9 = comdsearch9.ExecuteReader
+                sql = "select title,funcname,func,funcparm from treeviewmenu where kind>=140000 and kind<150000 order by addtime desc"
+                Dim cmd As System.Data.OleDb.OleDbCommand
+                cmd = New System.Data.OleDb.OleDbCommand(sql, conn)
+                Dim reader As System.Data.OleDb.OleDbDataReader
+                reader = cmd.ExecuteReader
                 ' This starts as Nothing, so with no matching rows the result box is left empty
                 ' rather than showing a message.
                 Dim allfunc As String
-                Do While reasearch9.Read()
-                    allfunc = allfunc & "公式名称:" & reasearch9.Item("title") & vbCrLf
-                    allfunc = allfunc & "公式标识:" & reasearch9.Item("funcname") & vbCrLf
-                    allfunc = allfunc & "参数列表:" & reasearch9.Item("funcparm") & vbCrLf
-                    allfunc = allfunc & "计算公式:" & reasearch9.Item("func") & vbCrLf & vbCrLf
+                Do While reader.Read()
+                    allfunc = allfunc & "公式名称:" & reader.Item("title") & vbCrLf
+                    allfunc = allfunc & "公式标识:" & reader.Item("funcname") & vbCrLf
+                    allfunc = allfunc & "参数列表:" & reader.Item("funcparm") & vbCrLf
+                    allfunc = allfunc & "计算公式:" & reader.Item("func") & vbCrLf & vbCrLf
                 Loop
                 Rtxtresult.Text = allfunc
                 Call CloseConn()
-                reasearch9 = Nothing
+                reader = Nothing
             Case "函数图像"
                 ' This hides the whole main panel instead of its child panels, so the graph panel
                 ' is the only one left showing.
@@ -93,24 +92,23 @@ Partial Public Class formMain
                 PnlMain.Visible = True
                 Rtxtresult.Visible = True
                 Call OpenConn()
-                Dim sqlsearch7 As String
+                Dim sql As String
                 ' Unlike the formula query, the lower bound here is inclusive: kinds 1500 to 1599
                 ' count as constants.
-                sqlsearch7 = "select title,varname,varvalue from var where kind>=1500 and kind<1600 order by addtime desc"
-                Dim comdsearch7 As System.Data.OleDb.OleDbCommand
-                comdsearch7 = New System.Data.OleDb.OleDbCommand(sqlsearch7, conn)
-                Dim reasearch7 As System.Data.OleDb.OleDbDataReader
-                comdsearch7 = New System.Data.OleDb.OleDbCommand(sqlsearch7, conn)
-                reasearch7 = comdsearch7.ExecuteReader
+                sql = "select title,varname,varvalue from var where kind>=1500 and kind<1600 order by addtime desc"
+                Dim cmd As System.Data.OleDb.OleDbCommand
+                cmd = New System.Data.OleDb.OleDbCommand(sql, conn)
+                Dim reader As System.Data.OleDb.OleDbDataReader
+                reader = cmd.ExecuteReader
                 Dim allconst As String
-                Do While reasearch7.Read()
-                    allconst = allconst & "常量名称:" & reasearch7.Item("title") & vbCrLf
-                    allconst = allconst & "常量标识:" & reasearch7.Item("varname") & vbCrLf
-                    allconst = allconst & "常量数值:" & reasearch7.Item("varvalue") & vbCrLf & vbCrLf
+                Do While reader.Read()
+                    allconst = allconst & "常量名称:" & reader.Item("title") & vbCrLf
+                    allconst = allconst & "常量标识:" & reader.Item("varname") & vbCrLf
+                    allconst = allconst & "常量数值:" & reader.Item("varvalue") & vbCrLf & vbCrLf
                 Loop
                 Rtxtresult.Text = allconst
                 Call CloseConn()
-                reasearch7 = Nothing
+                reader = Nothing
             Case "返回运算"
                 PnlImg.Visible = False
                 Pnladdconst.Visible = False

@@ -1,6 +1,5 @@
 Imports System.net
 Imports System.Data.OleDb
-Imports System.Web
 Imports System.Management
 Imports System.Math
 
@@ -9,21 +8,21 @@ Partial Public Class formMain
     Inherits System.Windows.Forms.Form
 
     Private Sub BtnFuncMod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFuncMod.Click
-        Dim tittle As String
+        Dim title As String
         Dim Func As String
         Dim funcname As String
         Dim forename As String
         Dim funcparm As String
         Dim i As Integer
         Dim sql As String
-        Dim trxt As String
-        Dim Cmd2 As System.Data.OleDb.OleDbCommand    '建立一个Command2
+        Dim usage As String
+        Dim cmd As System.Data.OleDb.OleDbCommand
 
-        tittle = TxtAddFuncName.Text   '名称
+        title = TxtAddFuncName.Text   '名称
         funcname = TxtAddFuncLogo.Text  '函数标识
         Func = TxtAddFuncExpress.Text   '公式
         funcparm = TxtAddFuncParm.Text    '函数参数
-        If tittle = "" Or funcname = "" Or Func = "" Or funcparm = "" Then
+        If title = "" Or funcname = "" Or Func = "" Or funcparm = "" Then
             MsgBox("信息未填完整，不能修改！")
             Exit Sub
         End If
@@ -31,35 +30,35 @@ Partial Public Class formMain
             MsgBox("你输入的公式不正确!请你重新检查....")
             Exit Sub
         End If
-        tittle = tittle.ToLower()
+        title = title.ToLower()
         funcname = funcname.ToLower()
         Func = Func.ToLower()
         funcparm = funcparm.ToLower()
-        Dim reg0 = Split(funcparm, ",")
+        Dim params = Split(funcparm, ",")
         Dim showname As String
         showname = funcname + "("
-        For i = 0 To UBound(reg0) - 1
+        For i = 0 To UBound(params) - 1
             showname = showname + ","
         Next i
         showname = showname + ")"
         forename = funcname + "("
-        trxt = TxtAddFuncUsed.Text.Replace("'", "")
+        usage = TxtAddFuncUsed.Text.Replace("'", "")
         Dim funclen As String
         funclen = Len(funcname)
         '开始处理
         OpenConn()
         sql = "update treeviewmenu set forename=?,showname=?,lenname=" & funclen & ", title=?,funcname=?,func=?,funcparm=?,txt=?  where id=" & Val(LblFuncId.Text)
-        Cmd2 = New System.Data.OleDb.OleDbCommand(sql, conn)
-        Cmd2.Parameters.AddWithValue("@forename", forename)
-        Cmd2.Parameters.AddWithValue("@showname", showname)
-        Cmd2.Parameters.AddWithValue("@title", tittle)
-        Cmd2.Parameters.AddWithValue("@funcname", funcname)
-        Cmd2.Parameters.AddWithValue("@func", Func)
-        Cmd2.Parameters.AddWithValue("@funcparm", funcparm)
-        Cmd2.Parameters.AddWithValue("@txt", trxt)
-        Cmd2.ExecuteNonQuery()
+        cmd = New System.Data.OleDb.OleDbCommand(sql, conn)
+        cmd.Parameters.AddWithValue("@forename", forename)
+        cmd.Parameters.AddWithValue("@showname", showname)
+        cmd.Parameters.AddWithValue("@title", title)
+        cmd.Parameters.AddWithValue("@funcname", funcname)
+        cmd.Parameters.AddWithValue("@func", Func)
+        cmd.Parameters.AddWithValue("@funcparm", funcparm)
+        cmd.Parameters.AddWithValue("@txt", usage)
+        cmd.ExecuteNonQuery()
         CloseConn()
-        Cmd2 = Nothing
+        cmd = Nothing
 
 
         MsgBox("修改成功!")
@@ -79,13 +78,13 @@ Partial Public Class formMain
 
     Private Sub BtnFuncDel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnFuncDel.Click
         Dim sql As String
-        Dim Cmd2 As System.Data.OleDb.OleDbCommand    '建立一个Command2
+        Dim cmd As System.Data.OleDb.OleDbCommand
         OpenConn()
         sql = "delete from treeviewmenu where id=" & Val(LblFuncId.Text)
-        Cmd2 = New System.Data.OleDb.OleDbCommand(sql, conn)
-        Cmd2.ExecuteNonQuery()
+        cmd = New System.Data.OleDb.OleDbCommand(sql, conn)
+        cmd.ExecuteNonQuery()
         CloseConn()
-        Cmd2 = Nothing
+        cmd = Nothing
 
         MsgBox("删除成功!")
         '清空函数的值

@@ -6,16 +6,11 @@ Imports System.Drawing
 Partial Public Class formMain
     Inherits System.Windows.Forms.Form
 
-#Region " =开头数据- "
-#End Region
-
-#Region " Windows 窗体设计器生成的代码 "
-
     Private Sub dodata(ByVal value As String) '把字符传转化为变量
         showStatus("状态提示>>>正在处理输入的数据或表达式......")
-        Dim inAllOrder As String = "&,+,-,*,/,^,~,!,|,[t],[r]"
-        Dim b As Object, i As Integer
-        Dim bb As Boolean = False
+        Dim allOperators As String = "&,+,-,*,/,^,~,!,|,[t],[r]"
+        Dim operators As Object, i As Integer
+        Dim hasOperator As Boolean = False
         Dim a, d, v
         value = value.Replace(";", "  ")
         value = value.Replace(vbCrLf, "  ")
@@ -34,23 +29,23 @@ Partial Public Class formMain
         value = value.Replace("  ", " ")
         value = value.Trim
         value = value.Replace(" ", ",")
-        Dim mo As Object
+        Dim command As Object
         ' The left side of -> names the command and the right side is its argument.
         If value Like "*->*" Then '求解方程组
-            mo = Split(value, "->")
-            If mo(0) Like "*f(*)*" Then
-                equation(mo(1), mo(0)) '解方程
-            ElseIf mo(0) Like "del" Then
-                removevar(mo(1))
-            ElseIf mo(0) Like "diff" Then
-                diff(mo(1))
+            command = Split(value, "->")
+            If command(0) Like "*f(*)*" Then
+                equation(command(1), command(0)) '解方程
+            ElseIf command(0) Like "del" Then
+                removevar(command(1))
+            ElseIf command(0) Like "diff" Then
+                diff(command(1))
             Else
-                v = Split(mo(1), ",")
+                v = Split(command(1), ",")
                 If UBound(v) = 0 Then
-                    Forecast(mo(0), v(0))
+                    Forecast(command(0), v(0))
                 Else
                     ' With two arguments the second one is passed first.
-                    Forecast(mo(0), v(1), v(0))
+                    Forecast(command(0), v(1), v(0))
                 End If
             End If
         Else
@@ -58,18 +53,18 @@ Partial Public Class formMain
             ' make this an assignment.
             a = value.Split("{")
             d = a(0).Split("=")
-            b = Split(inAllOrder, ",")
+            operators = Split(allOperators, ",")
             ' No = means an expression or command, one = means an assignment, and more than one
             ' leaves without refreshing the log.
             Select Case (UBound(d))
                 Case 0
-                    For i = 0 To UBound(b)
-                        If value.IndexOf(b(i)) > -1 Then
-                            bb = True
+                    For i = 0 To UBound(operators)
+                        If value.IndexOf(operators(i)) > -1 Then
+                            hasOperator = True
                             Exit For
                         End If
                     Next
-                    If bb = True Then '如果有关键字，就进行计算
+                    If hasOperator = True Then '如果有关键字，就进行计算
                         v = GetResult(value)
                         If IsArray(v) Then
                             result &= vbCrLf & value & "　=　" & vbCrLf & MatrixToString(v)
@@ -208,8 +203,6 @@ Partial Public Class formMain
         Next
         Return result
     End Function
-
-#End Region
 
 
     Private Sub formMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

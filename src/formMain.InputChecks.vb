@@ -7,10 +7,9 @@ Partial Public Class formMain
     ''' </summary>
     Private Function Checkexpress(ByVal Value As String) As Boolean
         Dim I As Integer
-        Dim num1, num2, num3, num4, num5, num6 As Integer
+        Dim bars, openRounds, closeRounds, openSquares, closeSquares, openBraces, closeBraces As Integer
         Dim TestChar, NoSuchChar As String
-        Dim SS As Object
-        Dim ii As Integer
+        Dim tokens As Object
         NoSuchChar = "||,(),)(,"
         NoSuchChar = NoSuchChar + "|(,#,<>,_,\,?,`,{},[],@,"
         NoSuchChar = NoSuchChar + "(*,(/,(+,(^,(&,"
@@ -21,12 +20,12 @@ Partial Public Class formMain
         NoSuchChar = NoSuchChar + "--,-),-/,-*,-+,-^,-+,-&,"
         NoSuchChar = NoSuchChar + "==,=),=/,=*,=+,=^,=&,"
         NoSuchChar = NoSuchChar + "&&,&),&/,&*,&+,&^"
-        SS = Split(NoSuchChar, ",")
-        For I = 0 To UBound(SS)
+        tokens = Split(NoSuchChar, ",")
+        For I = 0 To UBound(tokens)
             ' The reported position is the zero-based index of the first listed token found, which
             ' need not be the leftmost error. For "a*)+-b" it reports "*)" at 1.
-            If Value.IndexOf(SS(I)) > -1 Then
-                showStatus("错误提示>>>表达式输入有误！位置：　" & Value.IndexOf(SS(I)) & "　错误字符：　" & SS(I))
+            If Value.IndexOf(tokens(I)) > -1 Then
+                showStatus("错误提示>>>表达式输入有误！位置：　" & Value.IndexOf(tokens(I)) & "　错误字符：　" & tokens(I))
                 Return False
             End If
         Next
@@ -45,25 +44,25 @@ Partial Public Class formMain
         ' above, but ")a(" passes.
         For I = 0 To Value.Length - 1
             TestChar = Value.Substring(I, 1)
-            If TestChar = "|" Then num1 = num1 + 1
-            If TestChar = "(" Then num2 = num2 + 1
-            If TestChar = ")" Then num3 = num3 + 1
-            If TestChar = "[" Then num4 = num4 + 1
-            If TestChar = "]" Then num5 = num5 + 1
-            If TestChar = "{" Then num6 = num6 + 1
-            If TestChar = "}" Then ii = ii + 1
+            If TestChar = "|" Then bars = bars + 1
+            If TestChar = "(" Then openRounds = openRounds + 1
+            If TestChar = ")" Then closeRounds = closeRounds + 1
+            If TestChar = "[" Then openSquares = openSquares + 1
+            If TestChar = "]" Then closeSquares = closeSquares + 1
+            If TestChar = "{" Then openBraces = openBraces + 1
+            If TestChar = "}" Then closeBraces = closeBraces + 1
         Next
         ' Example: "((a)" gives 2 "(" and 1 ")", so it reports 1 missing ")".
-        If num2 > num3 Then showStatus("错误提示>>>　缺少" & num2 - num3 & "个括号 )") : Return False
-        If num2 < num3 Then showStatus("错误提示>>>　缺少" & num3 - num2 & "个括号 (") : Return False
-        If num4 > num5 Then showStatus("错误提示>>>　缺少" & num4 - num5 & "个指令结束符 ]") : Return False
-        If num4 < num5 Then showStatus("错误提示>>>　缺少" & num5 - num4 & "个指令开始符 [") : Return False
-        If num6 > ii Then showStatus("错误提示>>>　缺少条件结束符 }") : Return False
-        If num6 < ii Then showStatus("错误提示>>>　缺少条件开始符 {") : Return False
+        If openRounds > closeRounds Then showStatus("错误提示>>>　缺少" & openRounds - closeRounds & "个括号 )") : Return False
+        If openRounds < closeRounds Then showStatus("错误提示>>>　缺少" & closeRounds - openRounds & "个括号 (") : Return False
+        If openSquares > closeSquares Then showStatus("错误提示>>>　缺少" & openSquares - closeSquares & "个指令结束符 ]") : Return False
+        If openSquares < closeSquares Then showStatus("错误提示>>>　缺少" & closeSquares - openSquares & "个指令开始符 [") : Return False
+        If openBraces > closeBraces Then showStatus("错误提示>>>　缺少条件结束符 }") : Return False
+        If openBraces < closeBraces Then showStatus("错误提示>>>　缺少条件开始符 {") : Return False
         ' Inside a condition "|" separates its parts; elsewhere bars come in pairs.
-        If num6 > 0 Then
+        If openBraces > 0 Then
         Else
-            If num1 Mod 2 <> 0 Then showStatus("错误提示>>> 缺少符号 |　") : Return False
+            If bars Mod 2 <> 0 Then showStatus("错误提示>>> 缺少符号 |　") : Return False
         End If
 
         Return True
@@ -74,27 +73,27 @@ Partial Public Class formMain
     Private Function Showhelp(ByVal Value As String) As Boolean
         ' The number of "=" decides the branch: none gives hints, one checks the left side, two or
         ' more warn.
-        Dim Vvv As Object = Value.Split("="c)
-        Dim msg, Vname As String
+        Dim sides As Object = Value.Split("="c)
+        Dim msg As String
         Dim I As Integer
         Dim Vnames As String = ""
-        Dim vv() As String
+        Dim parts() As String
         Showhelp = True
-        Select Case UBound(Vvv)
+        Select Case UBound(sides)
             Case Is = 0
                 If Value Like "*->*" Then
                     ' Only the parts before and after the first "->" are used in the hint.
-                    vv = Split(Value, "->")
-                    Select Case vv(0)
+                    parts = Split(Value, "->")
+                    Select Case parts(0)
                         Case Is = "del"
-                            msg = "删除变量　" & vv(1)
+                            msg = "删除变量　" & parts(1)
                         Case Is = "diff"
-                            msg = "查看数列的差分及比率　" & vv(1)
+                            msg = "查看数列的差分及比率　" & parts(1)
                         Case Else
-                            If vv(0) Like "*f(*)*" Then
-                                msg = "解方程或方程组　" & vv(1)
+                            If parts(0) Like "*f(*)*" Then
+                                msg = "解方程或方程组　" & parts(1)
                             Else
-                                msg = "进入预测系统　" & vv(1)
+                                msg = "进入预测系统　" & parts(1)
                             End If
                     End Select
                     showStatus("友情提示>>> " & msg)
@@ -139,7 +138,7 @@ Partial Public Class formMain
             Case Is = 1
                 ' Inside Like brackets, "+-/" is a range, so a comma or period before "=" also
                 ' triggers this warning.
-                If Vvv(0) Like "*[+-/^()<>|&%*{}$]*" Or Vvv(0) = "*" Or Vvv(0) = "[" Or Vvv(0) = "]" Then
+                If sides(0) Like "*[+-/^()<>|&%*{}$]*" Or sides(0) = "*" Or sides(0) = "[" Or sides(0) = "]" Then
                     showStatus("警告提示>>> ！你输入的表达式中，等号前包含了运算符，请确保此表达式为条件运算！！！")
                     showErr("警告提示>>> ！你输入的表达式中，等号前包含了运算符，请确保此表达式为条件运算并且输入正确！！！", Color.Red)
                 End If

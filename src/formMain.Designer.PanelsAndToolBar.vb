@@ -4,7 +4,6 @@ Imports System.Data.OleDb
 Imports System.Drawing.Drawing2D
 Imports Microsoft.Win32
 Imports System.Runtime.InteropServices
-Imports System.Data.SqlClient
 Imports System.Management
 Partial Public Class formMain
     Inherits System.Windows.Forms.Form

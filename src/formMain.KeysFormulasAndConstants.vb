@@ -1,6 +1,5 @@
 Option Strict Off
 Imports System.Windows.Forms
-Imports System.Data.SqlClient
 Imports System.Runtime.InteropServices
 Imports System.Data.oledb
 Partial Public Class formMain
@@ -108,10 +107,7 @@ Partial Public Class formMain
         ' Node text of the form "name=value" inserts only the part before the first "="; other
         ' nodes go to doevents.
         If s Like "*=*" Then
-            Dim a$
-            a = s
-            Dim ab As Object = a.Split("=")
-            addmsg(ab(0))
+            addmsg(s.Split("=")(0))
         Else
             doevents(s)
         End If
