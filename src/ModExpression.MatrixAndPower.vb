@@ -12,7 +12,7 @@ Partial Module ModExpression
         Dim i, j As Integer
         Dim Done As Boolean = False
         Dim Pri As Object
-        Dim Var As String
+        Dim Key As String
         Dim Tail, Head As String
         Dim SingleC As Char
         For i = 0 To value.Length - 1
@@ -27,17 +27,17 @@ Partial Module ModExpression
                         For j = i + 1 To value.Length - 1
                             SingleC = CType(value.Substring(j, 1), Char)
                             If SingleC = "|" Then
-                                Pri = SetValue(dofunc(Var))
-                                value = Replace(value, Var, Pri)
+                                Pri = SetValue(dofunc(Key))
+                                value = Replace(value, Key, Pri)
                                 ' Once the inner text has become one key, the rescan finds the
                                 ' |key| form.
                                 Return GetMatrix(value)
                             Else
-                                Var = Var & SingleC
+                                Key = Key & SingleC
                             End If
                         Next
                     Else
-                        Var = value.Substring(i + 1, 6)
+                        Key = value.Substring(i + 1, 6)
                     End If
                     Done = True
                 Case "["
@@ -47,7 +47,7 @@ Partial Module ModExpression
                         MsgBox("错误！没有指定要操作的向量!")
                         Return 0
                     Else
-                        Var = value.Substring(i - 6, 6)
+                        Key = value.Substring(i - 6, 6)
                     End If
                     ' The six characters after [ are the key of the index or of a word such as t
                     ' or tri.
@@ -60,7 +60,7 @@ Partial Module ModExpression
         If Done Then
             ' Operands are fixed six-character keys into TmpVar, found by position next to the
             ' sign.
-            Pri = TmpVar.Item(Var)
+            Pri = TmpVar.Item(Key)
             Select Case Head
                 Case "|"
                     If IsNumeric(Pri) Then
@@ -70,13 +70,13 @@ Partial Module ModExpression
                     Else
                         Pri = 0
                     End If
-                    ' Var and Head together form the text to replace, here |key|.
-                    Var = "|" & Var
+                    ' Key and Head together form the text to replace, here |key|.
+                    Key = "|" & Key
                 Case "["
                     ' Head becomes ] so the replaced text is key[tail]: 6 + 1 + 6 + 1 = 14
                     ' characters.
                     Head = "]"
-                    Var = Var & "[" & Tail
+                    Key = Key & "[" & Tail
                     ' From here Tail holds the stored value rather than its key, which is why the
                     ' text to replace was built first.
                     Tail = TmpVar.Item(Tail)
@@ -97,7 +97,7 @@ Partial Module ModExpression
             Dim Value2 As String = SetValue(Pri)
             ' Replace changes every copy of the same text. Identical pieces name the same keys, so
             ' they get the same result.
-            value = Replace(value, Var & Head, Value2)
+            value = Replace(value, Key & Head, Value2)
             Return GetMatrix(value)
         End If
         Return value
@@ -110,7 +110,7 @@ Partial Module ModExpression
         Dim i As Integer
         Dim Done As Boolean = False
         Dim Pri As Object
-        Dim Var As String
+        Dim Key As String
         Dim Head, Tail As String
         Dim Mid As Object
         Dim Out As String
@@ -121,7 +121,7 @@ Partial Module ModExpression
             Head = value.Substring(i, 1)
             Select Case Head
                 Case "^", "~"
-                    Var = value.Substring(i - 6, 6)
+                    Key = value.Substring(i - 6, 6)
                     ' With fewer than six characters after the sign there is no exponent or index
                     ' key.
                     If value.Length - i - 1 >= 6 Then
@@ -133,16 +133,16 @@ Partial Module ModExpression
                     End If
                     Done = True
                 Case "!"
-                    Var = value.Substring(i - 6, 6)
+                    Key = value.Substring(i - 6, 6)
                     Done = True
                 Case "%"
-                    Var = value.Substring(i - 6, 6)
+                    Key = value.Substring(i - 6, 6)
                     Done = True
             End Select
             If Done Then Exit For
         Next
         If Done Then
-            Pri = TmpVar.Item(Var)
+            Pri = TmpVar.Item(Key)
             Select Case Head
                 Case "^"
                     If Tail <> "" Then
@@ -211,7 +211,7 @@ Partial Module ModExpression
                         Return 0
                     End If
                     Out = SetValue(arr)
-                    value = Replace(value, Var & "^" & Tail, Out)
+                    value = Replace(value, Key & "^" & Tail, Out)
                     Return GetPower(value)
                 Case "%"
                     If IsNumeric(Pri) Then
@@ -230,7 +230,7 @@ Partial Module ModExpression
                         Return 0
                     End If
                     Out = SetValue(arr)
-                    value = Replace(value, Var & "%", Out)
+                    value = Replace(value, Key & "%", Out)
                     Return GetPower(value)
                 Case "!"
                     If IsNumeric(Pri) Then
@@ -260,7 +260,7 @@ Partial Module ModExpression
                         Return 0
                     End If
                     Out = SetValue(arr)
-                    value = Replace(value, Var & "!", Out)
+                    value = Replace(value, Key & "!", Out)
                     Return GetPower(value)
                 Case "~"
                     If Tail <> "" Then
@@ -324,7 +324,7 @@ Partial Module ModExpression
                         Return 0
                     End If
                     Out = SetValue(arr)
-                    value = Replace(value, Var & "~" & Tail, Out)
+                    value = Replace(value, Key & "~" & Tail, Out)
                     Return GetPower(value)
             End Select
         End If

@@ -95,9 +95,9 @@ Partial Module ModExpression
 
         ' Order matters: functions are collapsed before brackets, and powers go before
         ' multiply/divide, which go before add/subtract.
-        value = Getint(value, 0)
-        value = GetTri(value, 0)
-        value = MinBracket(value, 0)
+        value = GetIntegral(value, 0)
+        value = GetFunction(value, 0)
+        value = SquareBracket(value, 0)
         If value Like "*(*" Then value = SmallBracket(value)
 
         value = GetVal(value)
@@ -112,7 +112,7 @@ Partial Module ModExpression
         dofunc = TmpVar(value)
     End Function
 
-    Private Function Getint(ByVal value As String, ByVal start As Integer)
+    Private Function GetIntegral(ByVal value As String, ByVal start As Integer)
         Dim i As Integer, cont As Boolean = False, out As Boolean = False
         Dim funct As String, funct_value As Object, temp As Integer, targ As String
         Dim rtn_str As String, rep As String, j As Integer
@@ -141,7 +141,7 @@ Partial Module ModExpression
                         ' A nested "int@(" restarts the scan one character later, so the innermost
                         ' call is evaluated first.
                         If rep = "int@(" Then
-                            Return ((Getint(value, i + 1)))
+                            Return GetIntegral(value, i + 1)
                         End If
                     End If
                 Next
@@ -156,14 +156,14 @@ Partial Module ModExpression
             ' Replace swaps every identical call at once. The scan then restarts until no "int@("
             ' is left.
             value = Replace(value, funct & targ & ")", rtn_str)
-            Getint = Getint(value, 0)
+            GetIntegral = GetIntegral(value, 0)
         Else
-            Getint = value
+            GetIntegral = value
         End If
     End Function
 
 
-    Private Function GetTri(ByVal value As String, ByVal start As Integer)
+    Private Function GetFunction(ByVal value As String, ByVal start As Integer)
         Dim i As Integer, k As Integer, funct_value As Object, cont As Boolean = False
         Dim funct As String, Temp As Integer, targ As String, needdo As Boolean = False, rep As String, substr
         For i = start To value.Length - 6
@@ -183,7 +183,7 @@ Partial Module ModExpression
                             For substr = 0 To UBound(func, 2)
                                 If rep = func(1, substr) Then
 
-                                    Return (GetTri(value, i + 1))
+                                    Return GetFunction(value, i + 1)
 
                                 End If
 
@@ -209,20 +209,20 @@ Partial Module ModExpression
             k = targ.Length + 2
             value = value.Remove(Temp, k)
             value = value.Insert(Temp, funct_value)
-            GetTri = GetTri(value, 0)
+            GetFunction = GetFunction(value, 0)
         Else
             If cont Then
                 funct_value = math_func(funct, targ)
                 funct_value = SetValue(funct_value)
                 value = Replace(value, funct & targ & ")", funct_value)
-                GetTri = GetTri(value, 0)
+                GetFunction = GetFunction(value, 0)
             Else
-                GetTri = value
+                GetFunction = value
             End If
         End If
     End Function
 
-    Private Function MinBracket(ByVal value As String, ByVal start As Integer) As String
+    Private Function SquareBracket(ByVal value As String, ByVal start As Integer) As String
         Dim i As Integer
         Dim Out As Boolean = False
         Dim tmp As Char, Res As String, m As Integer, OutRes
@@ -254,7 +254,7 @@ Partial Module ModExpression
             OutRes = SetValue(Res)
             ' Only the first copy: the scan resumes after it and reaches the others in turn.
             value = Replace(value, "[" & Res & "]", "[" & OutRes & "]", 1, 1)
-            Return (MinBracket(value, i + 6))
+            Return SquareBracket(value, i + 6)
         Else
             Return (value)
         End If
@@ -263,7 +263,7 @@ Partial Module ModExpression
 
     Private Function GetVal(ByVal value As String) As String
         Dim i As Integer
-        Dim format As String, tmp As Char, IsN As Boolean
+        Dim output As String, tmp As Char, IsN As Boolean
         Dim res As String
         ' A leading minus gets a zero in front so it is read as subtraction, e.g. "-3+1" becomes
         ' "0-3+1".
@@ -277,7 +277,7 @@ Partial Module ModExpression
                 OrElse tmp = "*" _
                 OrElse tmp = "!" Then
                 If i = 0 Then
-                    format = tmp
+                    output = tmp
                 Else
                     If tmp = "." Then
                         res = res & "."
@@ -292,19 +292,19 @@ Partial Module ModExpression
             If IsN OrElse i = value.Length - 1 Then
                 If res <> "" Then
                     If IsNumeric(res) Then
-                        format = format & SetValue(Val(res))
+                        output = output & SetValue(Val(res))
                     Else
                         ' Lookup order is stored variables, then TmpVar names (kept as names),
                         ' then system variables. A stored variable therefore hides a system
                         ' variable of the same name.
                         If Moddata.Var.ContainsKey(res) Then
-                            format = format & SetValue(If(IsArray(Moddata.Var(res)), Moddata.Var(res).Clone, Moddata.Var(res)))
+                            output = output & SetValue(If(IsArray(Moddata.Var(res)), Moddata.Var(res).Clone, Moddata.Var(res)))
 
                         ElseIf TmpVar.ContainsKey(res) Then
-                            format = format & res
+                            output = output & res
 
                         ElseIf Moddata.SysVar.ContainsKey(res) Then
-                            format = format & SetValue(If(IsArray(Moddata.SysVar(res)), Moddata.SysVar(res).Clone, Moddata.SysVar(res)))
+                            output = output & SetValue(If(IsArray(Moddata.SysVar(res)), Moddata.SysVar(res).Clone, Moddata.SysVar(res)))
                         Else
                             ' An unknown name clears TmpVar and returns the warning text in place
                             ' of an expression, so the later passes get that text.
@@ -318,16 +318,16 @@ Partial Module ModExpression
                     res = ""
                 End If
                 If IsN Then
-                    format = format & tmp
+                    output = output & tmp
                 Else
                     If tmp = "|" OrElse tmp = ")" OrElse tmp = "]" Then
-                        format = format & tmp
+                        output = output & tmp
                     End If
                 End If
             End If
 
         Next i
-        GetVal = format
+        GetVal = output
     End Function
 
     Private Function SmallBracket(ByVal value As String)
