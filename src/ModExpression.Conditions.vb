@@ -36,21 +36,20 @@ Partial Friend Module ModExpression
             value1 = resultarr(0).replace(";", ":")
             value1 = value1.Replace("=", ":")
             Dim resultarr1 = Split(value1, ":")
-            Dim begin As Decimal
-            Dim tstend As Decimal
-            Dim tstevery As Decimal
+            Dim lastValue As Decimal
+            Dim firstValue As Decimal
+            Dim stepSize As Decimal
             Dim temp1 As Object
-            ' The number of fields after the name picks the range. In every case tstend is the
-            ' first value tried and begin is the last.
+            ' The number of fields after the name picks the range.
             Select Case UBound(resultarr1)
                 ' One field gives the start, with step 1 and 1001 values. For example, "x:3" tries
                 ' 3 through 1003.
                 Case 1 '例如40:3，循环条件表达式
-                    tstevery = 1
+                    stepSize = 1
                     temp1 = Getresult(resultarr1(1))
                     If IsNumeric(temp1) Then
-                        tstend = CDec(temp1)
-                        begin = tstend + 1000
+                        firstValue = CDec(temp1)
+                        lastValue = firstValue + 1000
                     Else
                         Return "循环条件出错!"
                     End If
@@ -59,49 +58,49 @@ Partial Friend Module ModExpression
                 Case 2
                     temp1 = Getresult(resultarr1(1))
                     If IsNumeric(temp1) Then
-                        tstend = CDec(temp1)
+                        firstValue = CDec(temp1)
                     Else
                         Return "循环条件出错!"
                     End If
                     temp1 = Getresult(resultarr1(2))
                     If IsNumeric(temp1) Then
-                        tstevery = CDec(temp1)
+                        stepSize = CDec(temp1)
                     Else
                         Return "循环条件出错!"
                     End If
-                    begin = 999 * tstevery + tstend
+                    lastValue = 999 * stepSize + firstValue
 
                 ' Start, step and end are all given.
                 Case 3
                     temp1 = Getresult(resultarr1(1))
                     If IsNumeric(temp1) Then
-                        tstend = CDec(temp1)
+                        firstValue = CDec(temp1)
                     Else
                         Return "循环条件出错!"
                     End If
                     temp1 = Getresult(resultarr1(2))
                     If IsNumeric(temp1) Then
-                        tstevery = CDec(temp1)
+                        stepSize = CDec(temp1)
                     Else
                         Return "循环条件出错!"
                     End If
                     temp1 = Getresult(resultarr1(3))
                     If IsNumeric(temp1) Then
-                        begin = CDec(temp1)
+                        lastValue = CDec(temp1)
                     Else
                         Return "循环条件出错!"
                     End If
                 ' With no range, or more than three fields, the values 1 through 1000 are tried
                 ' with step 1.
                 Case Else '例如40，循环条件表达式
-                    tstend = 1
-                    begin = 1000
-                    tstevery = 1
+                    firstValue = 1
+                    lastValue = 1000
+                    stepSize = 1
             End Select
             ' One trial at the first value rejects, before the loop, an expression that gives a
             ' matrix or no number. Replace swaps every occurrence of the name text, even inside
             ' longer names.
-            value2 = cstr1.Replace(resultarr1(0), SetValue(tstend))
+            value2 = cstr1.Replace(resultarr1(0), SetValue(firstValue))
             value2 = Getresult(value2)
             If IsArray(value2) Then
                 Return "表达式的值为数组！不能穷举！"
@@ -113,7 +112,7 @@ Partial Friend Module ModExpression
                 Dim resultarr2 = Split(resultarr(1), ":")
                 isit = False '''条件表达式是否满足
                 ' The first value that meets every condition wins, and the search stops there.
-                For i As Decimal = tstend To begin Step tstevery
+                For i As Decimal = firstValue To lastValue Step stepSize
                     value2 = cstr1.Replace(resultarr1(0), SetValue(i))
                     value2 = Getresult(value2)
 
