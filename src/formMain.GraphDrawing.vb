@@ -143,12 +143,12 @@ Partial Public Class formMain
         dx = Val(TxtXmv.Text) * 5
         dy = Val(TxtYmv.Text) * 5
         '重设绘图区间
-        Dim X, Y As Single
+        Dim scaleX, scaleY As Single
         ' These are pixels per unit, and both scales use originY, the half height. Example: NumX 0
-        ' and a box 400 high give X = 101 * 200 / 500 = 40.4. NumY 0 gives Y = 101 * 200 / 300,
-        ' about 67.3.
-        X = CType(beginX * originY / 500, Single)
-        Y = CType(beginY * originY / 300, Single)
+        ' and a box 400 high give scaleX = 101 * 200 / 500 = 40.4. NumY 0 gives scaleY = 101 * 200
+        ' / 300, about 67.3.
+        scaleX = beginX * originY / 500
+        scaleY = beginY * originY / 300
 
         ' Coefficients are checked in the order a, b, c, and the first failure stops before
         ' anything is drawn. An empty box leaves its coefficient as Nothing, and it is still
@@ -223,8 +223,8 @@ Partial Public Class formMain
                         x2 = x1 + 0.1
                         x2 = Math.Round(x2, 5)
                         '求出自变量的新值
-                        x1new = originX + dx + x1 * X
-                        x2new = originX + dx + x2 * X
+                        x1new = originX + dx + x1 * scaleX
+                        x2new = originX + dx + x2 * scaleX
 
                         '求出x1处的函数值
                         c = SetValue(x1)
@@ -241,10 +241,10 @@ Partial Public Class formMain
                         '验证表达式的是否为数值
                         If IsNumeric(y1new) And IsNumeric(y2new) Then
                             '将函数值换算为绘图坐标
-                            y1new = originY - dy - y1new * Y
+                            y1new = originY - dy - y1new * scaleY
                             ' Screen y grows downward, so the value is subtracted from the centre.
-                            ' Example: value 1 with Y 67.3 and originY 200 gives pixel 132.7.
-                            y2new = originY - dy - y2new * Y
+                            ' Example: value 1 with scaleY 67.3 and originY 200 gives pixel 132.7.
+                            y2new = originY - dy - y2new * scaleY
                             mydraw.drawline(x1new, y1new, x2new, y2new, SelectColor.Color)
                         End If
                     Next x1
