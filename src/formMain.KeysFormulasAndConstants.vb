@@ -12,7 +12,7 @@ Partial Public Class formMain
         ' In mode 0, and in mode 1 for values without "->", a value fills the first empty "()" or
         ' "(,)" in the text, right after its "(", instead of going to the caret. Only the first
         ' match is used.
-        If model = 0 Then
+        If mode = 0 Then
             If s Like "*()*" Then
                 slen = s.IndexOf("()") + 1
                 txtInbut.Text = s.Insert(slen, value)
@@ -58,11 +58,11 @@ Partial Public Class formMain
     End Sub
     Private Sub btnSig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSig.Click
         Me.txtInbut.BackColor = Color.White
-        model = 0
+        mode = 0
     End Sub
     Private Sub BtnBat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBat.Click
         Me.txtInbut.BackColor = Color.YellowGreen
-        model = 1
+        mode = 1
     End Sub
 
     Private Sub del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles del.Click, del1.Click

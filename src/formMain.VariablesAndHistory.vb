@@ -397,7 +397,7 @@ Partial Public Class formMain
             ' The pass raised by setting Text has handled the tidied text.
             Return
         End If
-        Select Case model
+        Select Case mode
             Case 0
                 ' And does not short-circuit, so Showhelp runs even when Checkexpress fails.
                 If Checkexpress(str) And Showhelp(str) Then

@@ -368,7 +368,7 @@ Partial Public Class formMain
     ''' Byte holds 0 to 255. Assigning a value outside that range raises OverflowException instead
     ''' of wrapping.
     ''' </summary>
-    Dim model As Byte
+    Dim mode As Byte
     ''' <summary>
     ''' This starts as Nothing. Comparison with "" and the Visual Basic string functions treat
     ''' Nothing as empty, but instance members such as .Length throw on it.
@@ -380,7 +380,7 @@ Partial Public Class formMain
     Dim donum As Integer
     Dim doconst As Integer
     ''' <summary>
-    ''' This is a Byte like model, so only 0 to 255 fit.
+    ''' This is a Byte like mode, so only 0 to 255 fit.
     ''' </summary>
     Dim IsReg As Byte
     Dim days As Integer
