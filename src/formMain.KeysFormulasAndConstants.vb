@@ -301,7 +301,7 @@ Partial Public Class formMain
         Dim sql As String
         Dim cmd As OleDbCommand
         Dim showname As String '显示名称
-        Dim doname As String '执行名称
+        Dim forename As String '执行名称
         Dim funcname As String '函数名称
         Dim express As String '表达式
         Dim parm As String '参数列表
@@ -332,11 +332,11 @@ Partial Public Class formMain
             showname = showname & ","
         Next
         showname = showname & ")"
-        doname = funcname & "("   '执行函数名
+        forename = funcname & "("   '执行函数名
         txt = TxtAddFuncUsed.Text.ToLower '用法
         ' The name length and the kind are written into the SQL text as numbers rather than passed
         ' as parameters.
-        Dim [cstr] As String = Len(funcname)
+        Dim namelen As String = Len(funcname)
         Dim kind As Integer '类型编号
         Dim funcbuild As String '自定义函数名表示法
         OpenConn()
@@ -366,13 +366,13 @@ Partial Public Class formMain
         End If
         reader.Close()
         kind = kind * 100
-        Dim shuzi() As Char = {"a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k", "l", "m", "n", _
+        Dim letters() As Char = {"a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k", "l", "m", "n", _
                                 "o", "p", "q", "r", "s", "t", "u", "v", "w", "x"}
         ' The letter comes from the third and fourth digits of the scaled kind. For category 1401
         ' the kind is 140100, the digits are "01" and the letter is "b". The default 14 scales to
         ' 1400, whose digits "00" give "a".
         Dim n As Integer = Val(kind.ToString.Substring(2, 2))
-        Dim letter As Char = shuzi(n)
+        Dim letter As Char = letters(n)
         '查找是否有自定函数
         sql = "select top 1 kind from treeviewmenu where kind>=" & kind & " and kind<=" & kind + 99 & " order by kind desc"
         cmd = New OleDbCommand(sql, conn)
@@ -388,7 +388,7 @@ Partial Public Class formMain
             sql = "insert into treeviewmenu (title,kind)"
             sql = sql & " values (?," & kind & ")"
             kind *= 100 : n = kind.ToString.Substring(2, 2)
-            funcbuild = shuzi(n) & "00@("
+            funcbuild = letters(n) & "00@("
             cmd = New OleDbCommand(sql, conn)
             cmd.Parameters.AddWithValue("?", title)
             cmd.ExecuteNonQuery()
@@ -399,12 +399,12 @@ Partial Public Class formMain
         End If
         '添加
         sql = "insert into treeviewmenu (title,funcname,showname,forename,doname,func,funcparm,lenname,kind,txt)"
-        sql = sql & " values (?,?,?,?,?,?,?," & [cstr] & "," & kind & ",?)"
+        sql = sql & " values (?,?,?,?,?,?,?," & namelen & "," & kind & ",?)"
         cmd = New OleDbCommand(sql, conn)
         cmd.Parameters.AddWithValue("?", formulaname)
         cmd.Parameters.AddWithValue("?", funcname)
         cmd.Parameters.AddWithValue("?", showname)
-        cmd.Parameters.AddWithValue("?", doname)
+        cmd.Parameters.AddWithValue("?", forename)
         cmd.Parameters.AddWithValue("?", funcbuild)
         cmd.Parameters.AddWithValue("?", express)
         cmd.Parameters.AddWithValue("?", parm)
@@ -497,23 +497,23 @@ Partial Public Class formMain
     Private Sub btnAddConst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddConst.Click
         Dim sql As String
         Dim cmd As OleDbCommand
-        Dim title As String = CmbAddConstKind.Text.Trim
-        Dim varname As String = txtAddConstname.Text.Trim
+        Dim category As String = CmbAddConstKind.Text.Trim
+        Dim title As String = txtAddConstname.Text.Trim
         ' The stored symbol always starts with "$". An empty logo leaves only "$", which the check
         ' below rejects.
-        Dim varlogo As String = "$" & txtAddConstLogo.Text.Trim.ToLower
+        Dim varname As String = "$" & txtAddConstLogo.Text.Trim.ToLower
         Dim varvalue As String = txtAddConstValue.Text.Trim
         Dim txt As String = txtAddConstUsed.Text
         Dim kind As Integer
         Dim reader As OleDbDataReader
-        If title = "选择常量类型" OrElse varname = "" OrElse varlogo = "$" OrElse varvalue = "" Then
+        If category = "选择常量类型" OrElse title = "" OrElse varname = "$" OrElse varvalue = "" Then
             MsgBox("信息未填完整，不能添加！")
             Return
         End If
         OpenConn()
         sql = "select top 1 kind from treeviewmenu where title = ?"
         cmd = New OleDbCommand(sql, conn)
-        cmd.Parameters.AddWithValue("?", title)
+        cmd.Parameters.AddWithValue("?", category)
         reader = cmd.ExecuteReader
         ' A chosen category supplies its own kind. Otherwise a new category row titled with the
         ' typed category takes the next kind in 1500 to 1599.
@@ -532,13 +532,13 @@ Partial Public Class formMain
             reader.Close()
             sql = "insert into treeviewmenu (title,kind) values (?," & kind & ")"
             cmd = New OleDbCommand(sql, conn)
-            cmd.Parameters.AddWithValue("?", title)
+            cmd.Parameters.AddWithValue("?", category)
             cmd.ExecuteNonQuery()
         End If
         sql = "insert into var (title,varname,varvalue,kind,txt) values (?,?,?," & kind & ",?)"
         cmd = New OleDbCommand(sql, conn)
+        cmd.Parameters.AddWithValue("?", title)
         cmd.Parameters.AddWithValue("?", varname)
-        cmd.Parameters.AddWithValue("?", varlogo)
         cmd.Parameters.AddWithValue("?", varvalue)
         cmd.Parameters.AddWithValue("?", txt)
         cmd.ExecuteNonQuery()
