@@ -334,7 +334,6 @@ Partial Public Class formMain
         txtAddConstUsed.Text = ""
         LblConstId.Text = ""
         txtAddConstLogo.Text = ""
-        LblConstId.Text = ""
     End Sub
 
     Private Sub btnFuncEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFuncEdit.Click
