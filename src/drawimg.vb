@@ -1119,13 +1119,11 @@ Public Class drawimg
                     End If
                 End If
             Case "抛物线"
-                Dim cs As Single
                 If a > 0 And c > 0 Then
-                    cs = c
                     ' c selects the opening direction: 1 right, 2 left, 3 up, 4 down. The
                     ' comparison is exact, so any other positive value draws nothing and leaves
                     ' funstr unset.
-                    Select Case cs
+                    Select Case c
                         Case 1 '右
                             'x = (y^2) / (2 * p)
                             For j = xe To 0 Step -0.01
